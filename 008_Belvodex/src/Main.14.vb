@@ -1,0 +1,210 @@
+Option Strict Off
+Option Explicit On
+
+Imports Belvodex.FileUtil
+Imports Belvodex.ByteUtil
+Imports System.Environment
+
+Imports System.ComponentModel
+
+Imports Microsoft.VisualBasic
+Imports System.Runtime.Serialization.Formatters.Soap
+
+Partial Public Class Main
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Collects attachment folders for the local domains in the message's To and Cc lists. Returns
+    ''' Nothing when no local domains are loaded, and an empty stack on any error, so callers must
+    ''' handle both. Paths pop in reverse order of lookup, and a domain that appears twice yields
+    ''' its path twice.
+    ''' </summary>
+    Private Function getattachmentpaths(ByVal dr As DataRow) As Stack
+        Dim stack0 As New Stack
+        Dim stack1 As New Stack
+        Dim domain As String
+        Dim drx() As DataRow
+        Dim dr1 As DataRow
+
+        If Ds_Process1.LocalDomains.Rows.Count = 0 Then Return Nothing
+        Try
+
+            ' The control is reused for every message, so earlier state is cleared before
+            ' importing.
+            MailMessage2.Reset()
+
+            MailMessage2.ImportFile(dr("emailname") & ".eml")
+
+            Dim tos, ccs As Object
+
+            tos = MailMessage2.[To]
+            ccs = MailMessage2.Cc
+            tos = extractemails(tos)
+            ccs = extractemails(ccs)
+
+            Dim aTo() As String
+            Dim aCc() As String
+
+
+            aTo = Split(tos, ",")
+            aCc = Split(ccs, ",")
+
+            For Each domain In aTo
+                ' Split of an empty list gives one empty element; blank entries are skipped here.
+                If Trim(domain).Length > 0 Then
+                    stack1.Push(stripemail(Trim(domain)))
+                End If
+            Next
+            For Each domain In aCc
+                If Trim(domain).Length > 0 Then
+                    stack1.Push(stripemail(Trim(domain)))
+                End If
+            Next
+
+
+            Do While stack1.Count > 0
+                domain = CStr(stack1.Pop)
+                ' Quotes are doubled so a value containing an apostrophe cannot break the Select
+                ' filter expression.
+                drx = Ds_Process1.LocalDomains.Select("LocalDomains = '" & domain.Replace("'", "''") & "'", "", DataViewRowState.CurrentRows)
+                For Each dr1 In drx
+                    ' Writing the empty string back marks the row as modified in the dataset.
+                    If IsDBNull(dr1("attachmentpath")) Then
+                        dr1("attachmentpath") = ""
+                    End If
+                    If dr1("saveattachment") = True Then
+                        stack0.Push(dr1("attachmentpath"))
+                    End If
+                Next
+            Loop
+            Return stack0
+
+        Catch ex As Exception
+            updatestatus3(ex.Message.ToString, "Save Attachment Path Lookup")
+            stack0.Clear()
+            Return stack0
+        End Try
+    End Function
+
+
+    Private Sub mnu_blacklistsort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_blacklistsort.Click
+
+        ListBox2.SuspendLayout()
+
+        ' Cleared first so Fill reloads the list rather than adding to or merging with rows
+        ' already held.
+        Ds_Process1.BlackList.Clear()
+
+        da_BlackList.Fill(Ds_Process1, "BlackList")
+
+        ListBox2.ResumeLayout()
+
+
+    End Sub
+
+    Private Sub blacklistmenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles blacklistmenu.Popup
+        ' Reloading is blocked while processing is running.
+        If inprocess Then
+            mnu_blacklistsort.Enabled = False
+        Else
+            mnu_blacklistsort.Enabled = True
+        End If
+    End Sub
+
+    Private Sub mnu_sort_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_sort.Click
+        ListBox1.SuspendLayout()
+
+        Ds_Process1.WhiteList.Clear()
+        da_WhiteList.Fill(Ds_Process1, "WhiteList")
+
+        ListBox1.ResumeLayout()
+    End Sub
+
+End Class
+
+
+''' <summary>
+''' One stored message file served to a mail client. Uid is the file name, and Size is the on-disk
+''' length read once at construction, not counting stuffed dots.
+''' </summary>
+Public Class PopMessage
+    Public Sub New(ByVal Filename As String)
+        m_Filename = Filename
+        m_Deleted = False
+        m_Size = FileUtil.GetFileSize(m_Filename)
+        m_Uid = FileUtil.GetFileNameFromPath(m_Filename)
+    End Sub
+
+    ''' <summary>
+    ''' Errors are ignored and Deleted is not changed here.
+    ''' </summary>
+    Public Sub Delete()
+        Try
+            System.IO.File.Delete(m_Filename)
+        Catch
+        End Try
+    End Sub
+
+    Public Overloads Overrides Function ToString() As String
+        ' Dot-stuffing: a line starting with "." gets a second one, so the client does not take it
+        ' as the end marker.
+        Dim strMsg As String = ByteUtil.ByteReplace(GetFileText(m_Filename), vbCrLf & ".", vbCrLf & "..")
+        If Not strMsg.EndsWith(vbCrLf) Then
+            strMsg &= vbCrLf
+        End If
+        Return strMsg
+    End Function
+
+    Public Function ToArray() As Byte()
+        Dim bytMsg() As Byte = ByteUtil.ByteReplace(GetFileBytes(m_Filename), vbCrLf & ".", vbCrLf & "..")
+        If bytMsg Is Nothing Then Return Nothing
+        If Not (bytMsg(bytMsg.Length - 2) = 13) And Not (bytMsg(bytMsg.Length - 1) = 10) Then
+            ByteUtil.ByteCat(bytMsg, ByteUtil.GetAsciiBytes(vbCrLf))
+        End If
+        Return bytMsg
+    End Function
+
+    Public Function GetLines(ByVal LineCount As Long) As Byte()
+        Dim bytMsg As Byte()
+        ' Splits at the first blank line into headers and body; with no body only the headers plus
+        ' a blank line are returned.
+        Dim arMsg As ArrayList = ByteUtil.ByteSplit(Me.ToArray, vbCrLf & vbCrLf, 2)
+        bytMsg = arMsg(0)
+        ByteUtil.ByteCat(bytMsg, vbCrLf & vbCrLf)
+        If arMsg.Count < 2 Then Return bytMsg
+        Dim bytBodyLines As Byte() = ByteUtil.BytesUpToToken(arMsg(1), vbCrLf, LineCount)
+        If bytBodyLines Is Nothing Then Return bytMsg
+        ByteUtil.ByteCat(bytMsg, bytBodyLines)
+        If Not (bytMsg(bytMsg.Length - 2) = 13) And Not (bytMsg(bytMsg.Length - 1) = 10) Then
+            ByteUtil.ByteCat(bytMsg, ByteUtil.GetAsciiBytes(vbCrLf))
+        End If
+        Return bytMsg
+    End Function
+
+    Public ReadOnly Property Size() As Long
+        Get
+            Return m_Size
+        End Get
+    End Property
+
+    Public ReadOnly Property Uid() As String
+        Get
+            Return m_Uid
+        End Get
+    End Property
+
+    Public Property Deleted() As Boolean
+        Get
+            Return m_Deleted
+        End Get
+        Set(ByVal Value As Boolean)
+            m_Deleted = Value
+        End Set
+    End Property
+
+    Private m_Deleted As Boolean
+    Private m_Size As Long
+    Private m_Uid As String
+    Private m_Filename As String
+
+End Class

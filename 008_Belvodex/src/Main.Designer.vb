@@ -1,0 +1,63 @@
+Partial Class Main
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DockableWindow6 As Infragistics.Win.UltraWinDock.DockableWindow
+    Friend WithEvents WindowDockingArea7 As Infragistics.Win.UltraWinDock.WindowDockingArea
+    Friend WithEvents mnu_FilterViews As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem45 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem46 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem47 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_layoutsave As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_layoutreset As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem48 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem49 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem50 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem51 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem52 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem53 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem54 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem55 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem56 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem62 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem63 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_webserver2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem58 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem64 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem66 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem67 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem69 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem70 As System.Windows.Forms.MenuItem
+    Friend WithEvents _Main_Toolbars_Dock_Area_Top As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents UltraToolbarsManager1 As Infragistics.Win.UltraWinToolbars.UltraToolbarsManager
+    Friend WithEvents _Main_Toolbars_Dock_Area_Bottom As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _Main_Toolbars_Dock_Area_Left As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents _Main_Toolbars_Dock_Area_Right As Infragistics.Win.UltraWinToolbars.UltraToolbarsDockArea
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents OleDbSelectCommand3 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbInsertCommand3 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbUpdateCommand3 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbDeleteCommand3 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents mnu_showwhiteliststats As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_slwhitelistdomain As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_slblacklistdomain As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+    Friend WithEvents OleDbSelectCommand1 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbInsertCommand1 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbUpdateCommand1 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbDeleteCommand1 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents dpreview As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_deliveragain As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem13 As System.Windows.Forms.MenuItem
+    Friend WithEvents OleDbSelectCommand6 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbInsertCommand6 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbUpdateCommand6 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents OleDbDeleteCommand6 As System.Data.OleDb.OleDbCommand
+    Friend WithEvents MailMessage3 As AxMailMessageCtrl.AxMailMessage
+    Friend WithEvents mnu_sort As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem14 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnu_blacklistsort As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem15 As System.Windows.Forms.MenuItem
+
+End Class

@@ -1,0 +1,35 @@
+Public Class WebRequest
+    Private m_Action As String
+    Private m_Filename As String
+    Private m_Version As String
+
+    Public ReadOnly Property Action() As String
+        Get
+            Return m_Action
+        End Get
+    End Property
+    Public ReadOnly Property Filename() As String
+        Get
+            Return m_Filename
+        End Get
+    End Property
+    Public ReadOnly Property Version() As String
+        Get
+            Return m_Version
+        End Get
+    End Property
+
+    Public Sub New(ByVal Request As String)
+        Dim Parts() As String
+        Dim Temp As String
+
+        'Strip off CRLF
+        Temp = Request.Substring(0, Request.Length - 2)
+
+        'Split into 3 parts seperated by spaces (if possible)
+        Parts = Temp.Split(CType(" ", Char()), 3)
+        m_Action = Parts(0).ToUpper
+        m_Filename = Parts(1).ToLower
+        m_Version = Parts(2).ToUpper
+    End Sub
+End Class
