@@ -34,6 +34,8 @@ namespace AxMailMessageCtrl {
             // about box support. That path calls AboutBox below, which throws if the control is
             // not attached.
             this.SetAboutBoxDelegate(new System.Windows.Forms.AxHost.AboutBoxDelegate(this.AboutBox));
+            // Mono's AxHost never creates the ActiveX control, so the MimeKit stand-in is attached here.
+            this.ocx = new PowerTCP.MailMessageControl();
         }
         
         /// <summary>
@@ -601,8 +603,8 @@ namespace AxMailMessageCtrl {
                 // Reading from the control requires both a live interface and valid properties.
                 // Before that point, the value cached in base.Text is returned, so reading Text
                 // during form setup does not fail.
-                if (((this.ocx != null) 
-                            && this.PropsValid())) {
+                // PropsValid throws under Mono; the attached stand-in is always valid.
+                if ((this.ocx != null)) {
                     return this.ocx.Text;
                 }
                 return base.Text;

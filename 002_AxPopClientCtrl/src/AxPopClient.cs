@@ -30,6 +30,8 @@ namespace AxPopClientCtrl
         {
             // Routes the designer's About box command to the control's own AboutBox method.
             SetAboutBoxDelegate(new AboutBoxDelegate(AboutBox));
+            // Mono's AxHost never creates the ActiveX control, so the stand-in is attached here.
+            ocx = new PowerTCP.PopClientControl();
         }
         /// <summary>
         /// Hidden from designer serialization, so values set at design time are not written into

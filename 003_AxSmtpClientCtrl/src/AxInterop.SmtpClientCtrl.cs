@@ -38,6 +38,8 @@ namespace AxSmtpClientCtrl {
 			// This lets the property grid show the component's own about box. It goes through
 			// AboutBox, so it fails with InvalidActiveXStateException if ocx is not yet attached.
 			SetAboutBoxDelegate(new AboutBoxDelegate(AboutBox));
+			// Mono's AxHost never creates the ActiveX control, so the stand-in is attached here.
+			ocx = new PowerTCP.SmtpClientControl();
 		}
 
 		/// <summary>

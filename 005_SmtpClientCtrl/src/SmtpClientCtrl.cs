@@ -136,6 +136,63 @@ namespace SmtpClientCtrl
         /// </summary>
         [MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(50)]
         public virtual extern short WriteBytes([MarshalAs(UnmanagedType.Struct)] object Value, [Optional, MarshalAs(UnmanagedType.Struct)] object Length);
+        [DispId(1)] public virtual extern short Action { get; set; }
+        [DispId(2)] public virtual extern string Address { get; set; }
+        [DispId(3)] public virtual extern bool Blocking { get; set; }
+        [DispId(14)] public virtual extern bool Connected { get; set; }
+        [DispId(15)] public virtual extern string DateStamp { get; set; }
+        [DispId(4)] public virtual extern bool Debug { get; set; }
+        [DispId(5)] public virtual extern string Domain { get; set; }
+        [DispId(16)] public virtual extern short Handle { get; set; }
+        [DispId(6)] public virtual extern string HostAddress { get; set; }
+        [DispId(7)] public virtual extern string HostName { get; set; }
+        [DispId(17)] public virtual extern bool IsBlocked { get; set; }
+        [DispId(18)] public virtual extern bool IsClosed { get; set; }
+        [DispId(19)] public virtual extern bool IsWritable { get; set; }
+        [DispId(8)] public virtual extern short LastError { get; set; }
+        [DispId(20)] public virtual extern string LocalAddress { get; set; }
+        [DispId(21)] public virtual extern string LocalName { get; set; }
+        [DispId(9)] public virtual extern short RemotePort { get; set; }
+        [DispId(10)] public virtual extern string RemoteService { get; set; }
+        [DispId(22)] public virtual extern short ResultCode { get; set; }
+        [DispId(23)] public virtual extern string ResultString { get; set; }
+        [DispId(24)] public virtual extern short Socket { get; set; }
+        [DispId(25)] public virtual extern string SendData { get; set; }
+        [DispId(11)] public virtual extern short SendLen { get; set; }
+        [DispId(26)] public virtual extern short State { get; set; }
+        [DispId(12)] public virtual extern short Timeout { get; set; }
+        [DispId(27)] public virtual extern string Vendor { get; set; }
+        [DispId(28)] public virtual extern string Version { get; set; }
+        [DispId(29)] public virtual extern string Recipient { get; set; }
+        [DispId(13)] public virtual extern bool AutoResolve { get; set; }
+        [DispId(30)] public virtual extern string Library { get; set; }
+        [DispId(31)] public virtual extern short SocketError { get; set; }
+        [DispId(41)] public virtual extern bool Trace { get; set; }
+        [DispId(42)] public virtual extern string TraceFile { get; set; }
+        [DispId(43)] public virtual extern int TraceFlags { get; set; }
+        [DispId(44)] public virtual extern string FileName { get; set; }
+        [DispId(48)] public virtual extern bool Extended { get; set; }
+        [DispId(49)] public virtual extern bool ReturnReceipt { get; set; }
+        [DispId(51)] public virtual extern string Password { get; set; }
+        [DispId(52)] public virtual extern string UserName { get; set; }
+        [DispId(54)] public virtual extern bool Secure { get; set; }
+        [DispId(55)] public virtual extern enumSecureCipher SecureCipher { get; set; }
+        [DispId(56)] public virtual extern enumSecureHash SecureHash { get; set; }
+        [DispId(57)] public virtual extern enumSecureKeyExchange SecureKeyExchange { get; set; }
+        [DispId(58)] public virtual extern enumSecureProtocol SecureProtocol { get; set; }
+        [DispId(59)] public virtual extern short CipherStrength { get; set; }
+        [DispId(60)] public virtual extern short HashStrength { get; set; }
+        [DispId(61)] public virtual extern string CertificateIssued { get; set; }
+        [DispId(62)] public virtual extern string CertificateExpires { get; set; }
+        [DispId(63)] public virtual extern string CertificateIssuer { get; set; }
+        [DispId(64)] public virtual extern string CertificateSubject { get; set; }
+        [DispId(65)] public virtual extern enumCertificateStatus CertificateStatus { get; set; }
+        [DispId(66)] public virtual extern int MessageSize { get; set; }
+        [DispId(1)] public virtual extern event _DSmtpClientEvents_ConnectEventHandler ConnectEvent;
+        [DispId(2)] public virtual extern event _DSmtpClientEvents_DisconnectEventHandler DisconnectEvent;
+        [DispId(3)] public virtual extern event _DSmtpClientEvents_LastErrorEventHandler LastErrorEvent;
+        [DispId(4)] public virtual extern event _DSmtpClientEvents_CancelEventHandler CancelEvent;
+        [DispId(5)] public virtual extern event _DSmtpClientEvents_ProgressEventHandler Progress;
     }
 
     /// <summary>
@@ -261,6 +318,58 @@ namespace SmtpClientCtrl
         short Write([In, Out, MarshalAs(UnmanagedType.BStr)] ref string Buffer, [In] short Length);
         [DispId(50), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         short WriteBytes([MarshalAs(UnmanagedType.Struct)] object Value, [Optional, MarshalAs(UnmanagedType.Struct)] object Length);
+        [DispId(1)] short Action { get; set; }
+        [DispId(2)] string Address { get; set; }
+        [DispId(3)] bool Blocking { get; set; }
+        [DispId(14)] bool Connected { get; set; }
+        [DispId(15)] string DateStamp { get; set; }
+        [DispId(4)] bool Debug { get; set; }
+        [DispId(5)] string Domain { get; set; }
+        [DispId(16)] short Handle { get; set; }
+        [DispId(6)] string HostAddress { get; set; }
+        [DispId(7)] string HostName { get; set; }
+        [DispId(17)] bool IsBlocked { get; set; }
+        [DispId(18)] bool IsClosed { get; set; }
+        [DispId(19)] bool IsWritable { get; set; }
+        [DispId(8)] short LastError { get; set; }
+        [DispId(20)] string LocalAddress { get; set; }
+        [DispId(21)] string LocalName { get; set; }
+        [DispId(9)] short RemotePort { get; set; }
+        [DispId(10)] string RemoteService { get; set; }
+        [DispId(22)] short ResultCode { get; set; }
+        [DispId(23)] string ResultString { get; set; }
+        [DispId(24)] short Socket { get; set; }
+        [DispId(25)] string SendData { get; set; }
+        [DispId(11)] short SendLen { get; set; }
+        [DispId(26)] short State { get; set; }
+        [DispId(12)] short Timeout { get; set; }
+        [DispId(27)] string Vendor { get; set; }
+        [DispId(28)] string Version { get; set; }
+        [DispId(29)] string Recipient { get; set; }
+        [DispId(13)] bool AutoResolve { get; set; }
+        [DispId(30)] string Library { get; set; }
+        [DispId(31)] short SocketError { get; set; }
+        [DispId(41)] bool Trace { get; set; }
+        [DispId(42)] string TraceFile { get; set; }
+        [DispId(43)] int TraceFlags { get; set; }
+        [DispId(44)] string FileName { get; set; }
+        [DispId(48)] bool Extended { get; set; }
+        [DispId(49)] bool ReturnReceipt { get; set; }
+        [DispId(51)] string Password { get; set; }
+        [DispId(52)] string UserName { get; set; }
+        [DispId(54)] bool Secure { get; set; }
+        [DispId(55)] enumSecureCipher SecureCipher { get; set; }
+        [DispId(56)] enumSecureHash SecureHash { get; set; }
+        [DispId(57)] enumSecureKeyExchange SecureKeyExchange { get; set; }
+        [DispId(58)] enumSecureProtocol SecureProtocol { get; set; }
+        [DispId(59)] short CipherStrength { get; set; }
+        [DispId(60)] short HashStrength { get; set; }
+        [DispId(61)] string CertificateIssued { get; set; }
+        [DispId(62)] string CertificateExpires { get; set; }
+        [DispId(63)] string CertificateIssuer { get; set; }
+        [DispId(64)] string CertificateSubject { get; set; }
+        [DispId(65)] enumCertificateStatus CertificateStatus { get; set; }
+        [DispId(66)] int MessageSize { get; set; }
     }
 
     /// <summary>
@@ -281,5 +390,24 @@ namespace SmtpClientCtrl
         void LastError([In, Out] ref short ErrorCode, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string ErrorString, [In, Out] ref short Response);
         [DispId(5), MethodImpl(MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
         void Progress([In, Out] ref int BytesCopied, [In, Out] ref int MessageSize, [In, Out] ref short Percent);
+    }
+
+    /// <summary>
+    /// The events carry the Ax wrapper's names (ConnectEvent …), because a C# class cannot declare
+    /// an event with the name of its Connect, Disconnect or Cancel method or LastError property.
+    /// </summary>
+    [ComVisible(false), TypeLibType((short) 0x10)]
+    public interface _DSmtpClientEvents_Event
+    {
+        event _DSmtpClientEvents_ConnectEventHandler ConnectEvent;
+        event _DSmtpClientEvents_DisconnectEventHandler DisconnectEvent;
+        event _DSmtpClientEvents_LastErrorEventHandler LastErrorEvent;
+        event _DSmtpClientEvents_CancelEventHandler CancelEvent;
+        event _DSmtpClientEvents_ProgressEventHandler Progress;
+    }
+
+    [ComImport, Guid("F070A869-7D7E-11CF-A8A0-444553540000"), CoClass(typeof(SmtpClientClass))]
+    public interface SmtpClient : _DSmtpClient, _DSmtpClientEvents_Event
+    {
     }
 }

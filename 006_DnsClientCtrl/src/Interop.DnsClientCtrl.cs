@@ -71,6 +71,12 @@ namespace DnsClientCtrl
         /// </summary>
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x1f)]
         public virtual extern short Query([In, MarshalAs(UnmanagedType.BStr)] string RecordName, [In] short RecordType, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string RecordData);
+        [DispId(1)]
+        public virtual extern string HostName { [return: MarshalAs(UnmanagedType.BStr)] get; [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        [DispId(2)]
+        public virtual extern string MailExchange { [return: MarshalAs(UnmanagedType.BStr)] get; }
+        [DispId(1)]
+        public virtual extern event _DDnsClientEvents_LastErrorEventHandler LastError;
     }
 
     [ComImport, Guid("C5FBB861-7B42-11CF-A8A0-444553540000"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
@@ -89,7 +95,14 @@ namespace DnsClientCtrl
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x16)]
         void Reset();
         [DispId(0x1f), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        short Query([In, MarshalAs(UnmanagedType.BStr)] string RecordName, [In] short RecordType, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string RecordData);
+        short Query([In, MarshalAs(UnmanagedType.BStr)] string RecordName, [In] short RecordType, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string RecordData);        [DispId(1)]
+        string HostName { [return: MarshalAs(UnmanagedType.BStr)] get; [param: In, MarshalAs(UnmanagedType.BStr)] set; }
+        /// <summary>
+        /// The preferred mail exchanger of HostName's domain (the MX record with the lowest
+        /// preference), or an empty string when the domain has none.
+        /// </summary>
+        [DispId(2)]
+        string MailExchange { [return: MarshalAs(UnmanagedType.BStr)] get; }
     }
 
     [ComImport, Guid("C5FBB862-7B42-11CF-A8A0-444553540000"), InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
@@ -101,4 +114,15 @@ namespace DnsClientCtrl
 
     [ComVisible(false)]
     public delegate void _DDnsClientEvents_LastErrorEventHandler([In, Out] ref short ErrorCode, [MarshalAs(UnmanagedType.BStr), In, Out] ref string ErrorString, [In, Out] ref short Response);
+
+    [ComVisible(false), TypeLibType((short) 0x10)]
+    public interface _DDnsClientEvents_Event
+    {
+        event _DDnsClientEvents_LastErrorEventHandler LastError;
+    }
+
+    [ComImport, Guid("C5FBB861-7B42-11CF-A8A0-444553540000"), CoClass(typeof(DnsClientClass))]
+    public interface DnsClient : _DDnsClient, _DDnsClientEvents_Event
+    {
+    }
 }

@@ -1,5 +1,7 @@
 namespace PopClientCtrl
 {
+    using System.Runtime.InteropServices;
+
     /// <summary>
     /// With no class interface, COM sees only _DPopClientEvents on this sink. The control can
     /// therefore call back only through the event methods below.
@@ -193,6 +195,77 @@ namespace PopClientCtrl
         [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [global::System.Runtime.InteropServices.DispIdAttribute(-552)]
         public virtual extern void AboutBox();
+
+        [DispId(1)] public virtual extern short Action { get; set; }
+        [DispId(18)] public virtual extern bool Connected { get; set; }
+        [DispId(2)] public virtual extern bool Debug { get; set; }
+        [DispId(19)] public virtual extern short Handle { get; set; }
+        [DispId(3)] public virtual extern string HostAddress { get; set; }
+        [DispId(4)] public virtual extern string HostName { get; set; }
+        [DispId(20)] public virtual extern bool IsBlocked { get; set; }
+        [DispId(21)] public virtual extern bool IsClosed { get; set; }
+        [DispId(22)] public virtual extern bool IsReadable { get; set; }
+        [DispId(5)] public virtual extern short LastError { get; set; }
+        [DispId(6)] public virtual extern bool LineBreak { get; set; }
+        [DispId(23)] public virtual extern string LocalAddress { get; set; }
+        [DispId(24)] public virtual extern string LocalName { get; set; }
+        [DispId(7)] public virtual extern short Message { get; set; }
+        [DispId(25)] public virtual extern short MessageCount { get; set; }
+        [DispId(26)] public virtual extern int MessageSize { get; set; }
+        [DispId(8)] public virtual extern string Password { get; set; }
+        [DispId(27)] public virtual extern string RecvData { get; set; }
+        [DispId(9)] public virtual extern short RecvLen { get; set; }
+        [DispId(28)] public virtual extern short RecvNext { get; set; }
+        [DispId(10)] public virtual extern short RemotePort { get; set; }
+        [DispId(29)] public virtual extern short ResultCode { get; set; }
+        [DispId(30)] public virtual extern string ResultString { get; set; }
+        [DispId(31)] public virtual extern short Socket { get; set; }
+        [DispId(32)] public virtual extern short State { get; set; }
+        [DispId(11)] public virtual extern short Timeout { get; set; }
+        [DispId(12)] public virtual extern string Username { get; set; }
+        [DispId(33)] public virtual extern string Vendor { get; set; }
+        [DispId(34)] public virtual extern string Version { get; set; }
+        [DispId(13)] public virtual extern string RemoteService { get; set; }
+        [DispId(14)] public virtual extern bool AutoResolve { get; set; }
+        [DispId(35)] public virtual extern string Library { get; set; }
+        [DispId(15)] public virtual extern bool Binary { get; set; }
+        [DispId(16)] public virtual extern bool Blocking { get; set; }
+        [DispId(36)] public virtual extern short SocketError { get; set; }
+        [DispId(17)] public virtual extern string Command { get; set; }
+        [DispId(37)] public virtual extern bool MultiLine { get; set; }
+        [DispId(45)] public virtual extern bool Trace { get; set; }
+        [DispId(46)] public virtual extern string TraceFile { get; set; }
+        [DispId(47)] public virtual extern int TraceFlags { get; set; }
+        [DispId(49)] public virtual extern string FileName { get; set; }
+        [DispId(50)] public virtual extern string SendData { get; set; }
+        [DispId(51)] public virtual extern short SendLen { get; set; }
+        [DispId(55)] public virtual extern short LastMessage { get; set; }
+        [DispId(56)] public virtual extern int MailboxSize { get; set; }
+        [DispId(57)] public virtual extern string MessageFrom { get; set; }
+        [DispId(58)] public virtual extern string MessageID { get; set; }
+        [DispId(59)] public virtual extern string NewPassword { get; set; }
+        [DispId(62)] public virtual extern string HeaderField { get; set; }
+        [DispId(63)] public virtual extern string HeaderValue { get; set; }
+        [DispId(65)] public virtual extern bool Secure { get; set; }
+        [DispId(66)] public virtual extern enumSecureCipher SecureCipher { get; set; }
+        [DispId(67)] public virtual extern enumSecureHash SecureHash { get; set; }
+        [DispId(68)] public virtual extern enumSecureKeyExchange SecureKeyExchange { get; set; }
+        [DispId(69)] public virtual extern enumSecureProtocol SecureProtocol { get; set; }
+        [DispId(70)] public virtual extern short CipherStrength { get; set; }
+        [DispId(71)] public virtual extern short HashStrength { get; set; }
+        [DispId(72)] public virtual extern string CertificateIssued { get; set; }
+        [DispId(73)] public virtual extern string CertificateExpires { get; set; }
+        [DispId(74)] public virtual extern string CertificateIssuer { get; set; }
+        [DispId(75)] public virtual extern string CertificateSubject { get; set; }
+        [DispId(76)] public virtual extern enumCertificateStatus CertificateStatus { get; set; }
+        [DispId(77)] public virtual extern int SecurityOptions { get; set; }
+
+        [DispId(1)] public virtual extern event PopClientCtrl._DPopClientEvents_ConnectEventHandler ConnectEvent;
+        [DispId(2)] public virtual extern event PopClientCtrl._DPopClientEvents_DisconnectEventHandler DisconnectEvent;
+        [DispId(3)] public virtual extern event PopClientCtrl._DPopClientEvents_LastErrorEventHandler LastErrorEvent;
+        [DispId(4)] public virtual extern event PopClientCtrl._DPopClientEvents_ReadEventHandler ReadEvent;
+        [DispId(5)] public virtual extern event PopClientCtrl._DPopClientEvents_CancelEventHandler CancelEvent;
+        [DispId(6)] public virtual extern event PopClientCtrl._DPopClientEvents_ProgressEventHandler Progress;
     }
     
     [global::System.Runtime.InteropServices.ComImportAttribute()]
@@ -261,6 +334,70 @@ namespace PopClientCtrl
         [global::System.Runtime.CompilerServices.MethodImplAttribute(global::System.Runtime.CompilerServices.MethodImplOptions.PreserveSig | global::System.Runtime.CompilerServices.MethodImplOptions.InternalCall)]
         [global::System.Runtime.InteropServices.DispIdAttribute(-552)]
         void AboutBox();
+
+        [DispId(1)] short Action { get; set; }
+        [DispId(18)] bool Connected { get; set; }
+        [DispId(2)] bool Debug { get; set; }
+        [DispId(19)] short Handle { get; set; }
+        [DispId(3)] string HostAddress { get; set; }
+        [DispId(4)] string HostName { get; set; }
+        [DispId(20)] bool IsBlocked { get; set; }
+        [DispId(21)] bool IsClosed { get; set; }
+        [DispId(22)] bool IsReadable { get; set; }
+        [DispId(5)] short LastError { get; set; }
+        [DispId(6)] bool LineBreak { get; set; }
+        [DispId(23)] string LocalAddress { get; set; }
+        [DispId(24)] string LocalName { get; set; }
+        [DispId(7)] short Message { get; set; }
+        [DispId(25)] short MessageCount { get; set; }
+        [DispId(26)] int MessageSize { get; set; }
+        [DispId(8)] string Password { get; set; }
+        [DispId(27)] string RecvData { get; set; }
+        [DispId(9)] short RecvLen { get; set; }
+        [DispId(28)] short RecvNext { get; set; }
+        [DispId(10)] short RemotePort { get; set; }
+        [DispId(29)] short ResultCode { get; set; }
+        [DispId(30)] string ResultString { get; set; }
+        [DispId(31)] short Socket { get; set; }
+        [DispId(32)] short State { get; set; }
+        [DispId(11)] short Timeout { get; set; }
+        [DispId(12)] string Username { get; set; }
+        [DispId(33)] string Vendor { get; set; }
+        [DispId(34)] string Version { get; set; }
+        [DispId(13)] string RemoteService { get; set; }
+        [DispId(14)] bool AutoResolve { get; set; }
+        [DispId(35)] string Library { get; set; }
+        [DispId(15)] bool Binary { get; set; }
+        [DispId(16)] bool Blocking { get; set; }
+        [DispId(36)] short SocketError { get; set; }
+        [DispId(17)] string Command { get; set; }
+        [DispId(37)] bool MultiLine { get; set; }
+        [DispId(45)] bool Trace { get; set; }
+        [DispId(46)] string TraceFile { get; set; }
+        [DispId(47)] int TraceFlags { get; set; }
+        [DispId(49)] string FileName { get; set; }
+        [DispId(50)] string SendData { get; set; }
+        [DispId(51)] short SendLen { get; set; }
+        [DispId(55)] short LastMessage { get; set; }
+        [DispId(56)] int MailboxSize { get; set; }
+        [DispId(57)] string MessageFrom { get; set; }
+        [DispId(58)] string MessageID { get; set; }
+        [DispId(59)] string NewPassword { get; set; }
+        [DispId(62)] string HeaderField { get; set; }
+        [DispId(63)] string HeaderValue { get; set; }
+        [DispId(65)] bool Secure { get; set; }
+        [DispId(66)] enumSecureCipher SecureCipher { get; set; }
+        [DispId(67)] enumSecureHash SecureHash { get; set; }
+        [DispId(68)] enumSecureKeyExchange SecureKeyExchange { get; set; }
+        [DispId(69)] enumSecureProtocol SecureProtocol { get; set; }
+        [DispId(70)] short CipherStrength { get; set; }
+        [DispId(71)] short HashStrength { get; set; }
+        [DispId(72)] string CertificateIssued { get; set; }
+        [DispId(73)] string CertificateExpires { get; set; }
+        [DispId(74)] string CertificateIssuer { get; set; }
+        [DispId(75)] string CertificateSubject { get; set; }
+        [DispId(76)] enumCertificateStatus CertificateStatus { get; set; }
+        [DispId(77)] int SecurityOptions { get; set; }
     }
     
     [global::System.Runtime.InteropServices.ComImportAttribute()]
@@ -312,15 +449,12 @@ namespace PopClientCtrl
     /// forwards COM events to them.
     /// </summary>
     [global::System.Runtime.InteropServices.ComVisible(false)]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)(16))]
     public delegate void _DPopClientEvents_CancelEventHandler();
     
     [global::System.Runtime.InteropServices.ComVisible(false)]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)(16))]
     public delegate void _DPopClientEvents_ConnectEventHandler();
     
     [global::System.Runtime.InteropServices.ComVisible(false)]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)(16))]
     public delegate void _DPopClientEvents_DisconnectEventHandler();
     
     /// <summary>
@@ -328,10 +462,44 @@ namespace PopClientCtrl
     /// Otherwise values a handler changes would not reach the control.
     /// </summary>
     [global::System.Runtime.InteropServices.ComVisible(false)]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)(16))]
     public delegate void _DPopClientEvents_LastErrorEventHandler([global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] ref short ErrorCode, [global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] [global::System.Runtime.InteropServices.MarshalAsAttribute(global::System.Runtime.InteropServices.UnmanagedType.BStr)] ref string ErrorString, [global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] ref short Response);
     
     [global::System.Runtime.InteropServices.ComVisible(false)]
-    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)(16))]
     public delegate void _DPopClientEvents_ProgressEventHandler([global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] ref int BytesCopied, [global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] ref int MessageSize, [global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] ref short Percent);
+
+    [global::System.Runtime.InteropServices.ComVisible(false)]
+    public delegate void _DPopClientEvents_ReadEventHandler([global::System.Runtime.InteropServices.InAttribute()] [global::System.Runtime.InteropServices.OutAttribute()] ref short DataLength);
+
+    /// <summary>
+    /// The events carry the Ax wrapper's names (ConnectEvent …), because a C# class cannot declare
+    /// an event with the name of its Connect, Disconnect, Read or Cancel method or LastError property.
+    /// </summary>
+    [global::System.Runtime.InteropServices.ComVisible(false)]
+    [global::System.Runtime.InteropServices.TypeLibTypeAttribute((short)(16))]
+    public interface _DPopClientEvents_Event
+    {
+        event PopClientCtrl._DPopClientEvents_ConnectEventHandler ConnectEvent;
+        event PopClientCtrl._DPopClientEvents_DisconnectEventHandler DisconnectEvent;
+        event PopClientCtrl._DPopClientEvents_LastErrorEventHandler LastErrorEvent;
+        event PopClientCtrl._DPopClientEvents_ReadEventHandler ReadEvent;
+        event PopClientCtrl._DPopClientEvents_CancelEventHandler CancelEvent;
+        event PopClientCtrl._DPopClientEvents_ProgressEventHandler Progress;
+    }
+
+    [global::System.Runtime.InteropServices.ComImportAttribute()]
+    [global::System.Runtime.InteropServices.GuidAttribute("F070A861-7D7E-11CF-A8A0-444553540000")]
+    [global::System.Runtime.InteropServices.CoClassAttribute(typeof(PopClientCtrl.PopClientClass))]
+    public interface PopClient : PopClientCtrl._DPopClient, PopClientCtrl._DPopClientEvents_Event
+    {
+    }
+
+    public enum enumCertificateStatus { popsCertificateNone = 0, popsCertificateValid = 1, popsCertificateNoMatch = 2, popsCertificateExpired = 3, popsCertificateRevoked = 4, popsCertificateUntrusted = 5, popsCertificateInvalid = 6 }
+
+    public enum enumSecureCipher { popsCipherNone = 0, popsCipherRC2 = 1, popsCipherRC4 = 2, popsCipherDES = 4, popsCipherDES3 = 8, popsCipherSkipjack = 0x10 }
+
+    public enum enumSecureHash { popsHashNone = 0, popsHashMD5 = 1, popsHashSHA = 2 }
+
+    public enum enumSecureKeyExchange { popsKeyExchangeNone = 0, popsKeyExchangeRSA = 1, popsKeyExchangeKEA = 2, popsKeyExchangeDH = 4 }
+
+    public enum enumSecureProtocol { popsProtocolNone = 0, popsProtocolSSL2 = 1, popsProtocolSSL3 = 2, popsProtocolPCT1 = 4, popsProtocolTLS1 = 8 }
 }

@@ -170,11 +170,11 @@ Partial Public Class Main
                       MailMessage2.Reset()
                       MailMessage2.ImportFile(Application.StartupPath & "\tempmail.eml")
 
-                      emailrow("emailsubject") = Left(MailMessage2.Subject, 255)
+                      emailrow("emailsubject") = Strings.Left(MailMessage2.Subject, 255)
 
                       emailrow("emailemail") = stripemail(getline("FROM:", eml))
-                      emailrow("emailfrom") = Left(getline("FROM:", eml), 255)
-                      emailrow("emailto") = Left(getline("TO:", eml), 255)
+                      emailrow("emailfrom") = Strings.Left(getline("FROM:", eml), 255)
+                      emailrow("emailto") = Strings.Left(getline("TO:", eml), 255)
                       emailrow("fromaccount") = accountrow("ID")
 
                       emailrow("emaildatereceived") = Now

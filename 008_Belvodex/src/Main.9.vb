@@ -2,10 +2,6 @@ Imports System.Text
 Imports System.Data.OleDb
 Imports System.Web.Mail
 Imports System.IO
-Imports Interop.MailMessageCtrl
-Imports Interop.SmtpClientCtrl
-Imports Interop.DnsClientCtrl
-Imports Interop.PopClientCtrl
 Imports Dart.PowerTCP.Sockets
 
 Partial Public Class Main
