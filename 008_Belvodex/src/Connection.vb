@@ -475,6 +475,7 @@ directorycreated:
             Return "-ERR no such msg" & Constants.vbCrLf
         ElseIf Index > 0 Then
             Dim Msg As PopMessage = CType(m_Messages.Item(CInt(Index - 1)), PopMessage)
+            If Msg.Deleted Then Return "-ERR no such msg" & Constants.vbCrLf
             Return String.Concat( _
                 "+OK ", Index.ToString, " ", Msg.Uid, Constants.vbCrLf)
         Else
@@ -484,7 +485,7 @@ directorycreated:
             Dim msg As PopMessage
             For i As Long = 0 To m_Messages.Count - 1
                 msg = CType(m_Messages.Item(CInt(i)), PopMessage)
-                str = String.Concat(str, (i + 1).ToString, " ", msg.Uid, Constants.vbCrLf)
+                If Not msg.Deleted Then str = String.Concat(str, (i + 1).ToString, " ", msg.Uid, Constants.vbCrLf)
             Next i
             str = String.Concat(str, "." & Constants.vbCrLf)
             Return str

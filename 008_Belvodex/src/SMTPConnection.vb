@@ -107,7 +107,7 @@ Public Class smtpConnection
                                     command = command & m_Tcp.Stream.Read(vbCrLf & "." & vbCrLf, BUFFERSIZE * 4, IsLine)
                                 End While
 
-                                command = command.Substring(0, command.Length - 5)
+                                command = command.Substring(0, command.Length - 5).Replace(vbCrLf & "..", vbCrLf & ".")
                                 Dim res As Object
                                 res = outputmessage(command)
                                 mainprocess.addemail(CStr(res), mailMessage, MailIsSender)

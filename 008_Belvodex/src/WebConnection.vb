@@ -82,6 +82,7 @@ Public Class WebConnection
                             Try
                                 temp_file_stream = New FileStream(m_RootDir + "\images\" + File, FileMode.Open, FileAccess.Read)
                             Catch
+                                m_Tcp.Send(general.mainprocess.web(File)) : m_Tcp.Close() : Exit Sub
                             End Try
 
 
