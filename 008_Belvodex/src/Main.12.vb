@@ -347,7 +347,8 @@ Partial Public Class Main
         End If
     End Sub
     Private Sub mnu_smtplog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        showlog("SMTPlog.txt")
+        ' The name updatestatus2 writes: Mono's file names keep their case.
+        showlog("smtplog.txt")
     End Sub
     Private Sub mnu_log_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         showlog("errorlog.txt")
@@ -362,7 +363,6 @@ Partial Public Class Main
         End Try
     End Sub
     Private Sub mnu_clearsmtplog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' Windows file names ignore case, so this is the same file showlog opens as "SMTPlog.txt".
         clearlogfile("smtplog.txt")
     End Sub
     Private Sub mnu_clearerrorlog_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -10,6 +10,8 @@ Partial Public Class SetupInformation
         da_setup.Fill(Ds_setup1, "SetupInformation")
         da_localdomains.Fill(Ds_setup1, "LocalDomains")
         da_attachments.Fill(Ds_setup1, "Attachments")
+        ' Read before the Fill: the bound combo selects the first account while it fills and saves it.
+        Dim smtpaccountid As Integer = CInt(GetSetting("BELVODEX", "SetupInformation", "SMTPAccount", 0))
         da_mailservers.Fill(Ds_setup1, "MailServers")
 
         CheckBox2.Checked = CBool(GetSetting("BELVODEX", "Setupinformation", "AutoStartBelvodex", CStr(False)))
@@ -45,7 +47,7 @@ Partial Public Class SetupInformation
         smtpport.Text = GetSetting("BELVODEX", "SetupInformation", "SMTPServerPort", 25)
         txt_mailserverdomain.Text = GetSetting("BELVODEX", "SetupInformation", "MailServerDomain", "yourmailserverdomain.com")
         ' A missing key selects value 0.
-        smtpaccount.SelectedValue = GetSetting("BELVODEX", "SetupInformation", "SMTPAccount", 0)
+        smtpaccount.SelectedValue = smtpaccountid
 
         chk_minimize.Checked = CBool(GetSetting("BELVODEX", "SetupInformation", "MinimizeOnStartup", CStr(False)))
         chk_popdelete.Checked = CBool(GetSetting("BELVODEX", "SetupInformation", "POPDelete", CStr(False)))
@@ -218,25 +220,32 @@ Partial Public Class SetupInformation
     End Sub
 
     Private Sub mnu_youremail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_youremail.Click
-        ' In SendKeys a bare % means Alt, so {%} types a literal percent sign; this inserts
-        ' %youremail% at the caret of the focused box.
-        SendKeys.Send("{%}youremail{%}")
+        ' Inserts %youremail% at the caret of the message box shown.
+        inserttoken("%youremail%")
     End Sub
     Private Sub mnu_yourname_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_yourname.Click
         ' Inserts %yourname% the same way; the token names match those in the reset texts.
-        SendKeys.Send("{%}yourname{%}")
+        inserttoken("%yourname%")
     End Sub
     Private Sub mnu_emailsubject_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_emailsubject.Click
-        SendKeys.Send("{%}emailsubject{%}")
+        inserttoken("%emailsubject%")
     End Sub
     Private Sub mnu_sendersemail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_sendersemail.Click
-        SendKeys.Send("{%}sendersemail{%}")
+        inserttoken("%sendersemail%")
     End Sub
     Private Sub mnu_date_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_date.Click
-        SendKeys.Send("{%}date{%}")
+        inserttoken("%date%")
     End Sub
     Private Sub mnu_time_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_time.Click
-        SendKeys.Send("{%}time{%}")
+        inserttoken("%time%")
+    End Sub
+
+    ' Mono's SendKeys types only into the active window and reads {%} as the Alt key, so the
+    ' token is put at the caret of the message page shown, the page mnu_reset resets.
+    Private Sub inserttoken(ByVal token As String)
+        Dim box As TextBox = txt_deliveryreceipt
+        If CType(WindowDockingArea3.Pane, Infragistics.Win.UltraWinDock.DockableGroupPane).Panes(1).IsActive Then box = txt_validationrequest
+        box.SelectedText = token
     End Sub
 
     Private Sub txt_port_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txt_port.Validated

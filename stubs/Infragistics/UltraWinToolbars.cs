@@ -53,7 +53,11 @@ namespace Infragistics.Win.UltraWinToolbars
             {
                 bar.strip.Items.Clear();
                 foreach (var tool in bar.Tools.Placed()) bar.strip.Items.Add(tool.CreateItem(false));
-                if (host != null && bar.strip.Parent != host) host.Controls.Add(bar.strip);
+                if (host != null && bar.strip.Parent != host)
+                {
+                    host.Controls.Add(bar.strip);
+                    host.Controls.SetChildIndex(bar.strip, 0); // docking takes the last child first: the first bar stays topmost
+                }
             }
         }
     }
