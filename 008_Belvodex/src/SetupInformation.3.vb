@@ -101,7 +101,7 @@ Partial Public Class SetupInformation
 
                 ' Marks the new row unchanged, so the next GetChanges(Added) does not insert it
                 ' again.
-                Ds_setup1.AcceptChanges()
+                Ds_setup1.LocalDomains.AcceptChanges()
             End If
         End If
         frm.Dispose()
@@ -115,7 +115,7 @@ Partial Public Class SetupInformation
         therow.Delete()
         ' Only the deleted row is sent; AcceptChanges then drops it from the table.
         da_localdomains.Update(Ds_setup1.GetChanges(DataRowState.Deleted), "localdomains")
-        Ds_setup1.AcceptChanges()
+        Ds_setup1.LocalDomains.AcceptChanges()
     End Sub
 
     ''' <summary>
@@ -170,7 +170,7 @@ Partial Public Class SetupInformation
                 therow.Item("AttachmentExt") = frm.entryvalue.Text
                 Ds_setup1.Attachments.Rows.Add(therow)
                 da_attachments.Update(Ds_setup1.GetChanges(DataRowState.Added), "Attachments")
-                Ds_setup1.AcceptChanges()
+                Ds_setup1.Attachments.AcceptChanges()
             End If
         End If
         frm.Dispose()
@@ -184,7 +184,7 @@ Partial Public Class SetupInformation
         therow.Delete()
 
         da_attachments.Update(Ds_setup1.GetChanges(DataRowState.Deleted), "attachments")
-        Ds_setup1.AcceptChanges()
+        Ds_setup1.Attachments.AcceptChanges()
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)

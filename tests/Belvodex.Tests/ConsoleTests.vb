@@ -245,9 +245,9 @@ Public Class ConsoleTests
                              user.txt_username.Text = "bob" : user.txt_userpassword.Text = "bobpw"
                              user.chk_forwardmail.Checked = True : user.txt_forwardto.Text = "carol@example.org"
                              user.Button1.PerformClick()
+                             ShowPage(s.scanattachments) : s.scanattachments.Checked = True
                              s.mnu_attachmentadd.PerformClick() : s.mnu_attachmentadd.PerformClick()
                              s.lst_attachments.SelectedIndex = 1 : s.mnu_attachmentdelete.PerformClick()
-                             ShowPage(s.scanattachments) : s.scanattachments.Checked = True
                              Dim pages = CType(s.WindowDockingArea3.Pane, Infragistics.Win.UltraWinDock.DockableGroupPane).Panes
                              pages(1).Activate()
                              s.txt_validationrequest.Text = "Hi " : s.txt_validationrequest.SelectionStart = 3
