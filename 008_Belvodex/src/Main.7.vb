@@ -142,7 +142,7 @@ Partial Public Class Main
                         htmlbody = ""
                         'this is the attachment extraction process - text attachments are ignored due to PowerTCP Bug
                         stack = getattachmentpaths(emailname)
-                        If stack.Count > 0 Then
+                        If stack IsNot Nothing AndAlso stack.Count > 0 Then
                             For currentpart = 0 To MailMessage.PartCount - 1
                                 MailMessage.Part = currentpart
                                 attachment = ""
