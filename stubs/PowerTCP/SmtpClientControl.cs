@@ -96,7 +96,9 @@ namespace PowerTCP
         /// </summary>
         public short SendMessage(string From, string Recpient, string FileName)
         {
-            if (smtp == null || !smtp.IsConnected)
+            // A send on a closed session connects to HostName:RemotePort first, as the delivery run
+            // goes on sending after a forward has disconnected the shared control.
+            if ((smtp == null || !smtp.IsConnected) && Connect() != 0)
             {
                 return Fail(10057, ("Not connected. " + ResultString).Trim());
             }

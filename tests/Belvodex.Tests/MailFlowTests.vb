@@ -195,8 +195,6 @@ Public Class MailFlowTests
             host.Main.MenuItem1.PerformClick()
             host.Main.MenuItem4.PerformClick()
             host.Main.MenuItem5.PerformClick()
-            ' A forward resets the shared SMTP control, so mail after it in the same run waits for the next.
-            host.Main.MenuItem5.PerformClick()
 
             Dim tool As String = sink.Find("Subject: Tool").Single()
             Assert.Contains("<inbox@home.test>", tool)
