@@ -391,7 +391,7 @@ Partial Public Class Main
         If frm_quickentry.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' An entry already on the whitelist is not added twice. The store is saved below even
             ' if the dialog was cancelled.
-            If checkwhitelist(frm_quickentry.entryvalue.Text) = False AndAlso frm_quickentry.Text IsNot Nothing Then
+            If checkwhitelist(frm_quickentry.entryvalue.Text) = False AndAlso frm_quickentry.entryvalue.Text <> "" Then
                 addtowhitelist(frm_quickentry.entryvalue.Text)
             End If
         End If
