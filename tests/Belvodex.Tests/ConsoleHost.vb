@@ -89,6 +89,7 @@ Public Class ConsoleHost
 
     ' A tick may come while an answer's own click runs a nested dialog: each form is answered once.
     Private Sub answerer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles answerer.Tick
+        handled.RemoveWhere(Function(f) Not f.Visible) ' Mono shows one file dialog form again
         For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToList()
             If f.Visible AndAlso f.Modal AndAlso handled.Add(f) Then
                 Seen.Add(f.GetType().Name & ":" & f.Text)
