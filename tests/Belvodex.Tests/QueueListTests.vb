@@ -261,11 +261,15 @@ Public Class QueueListTests
                        Return ConsoleHost.Click(f, "OK")
                    End If
                    If f.Text = "Open" Then
-                       ' A typed path first takes the dialog to its folder, then Open takes the file.
-                       For Each c As Control In Descendants(f)
-                           If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file()
-                       Next
-                       Return ConsoleHost.Click(f, "Open") AndAlso ConsoleHost.Click(f, "Open")
+                       ' Mono's dialog opens on the last folder or the desktop, and takes a file only from
+                       ' a folder that exists: a typed folder first takes it there, then Open takes the file.
+                       Dim name = Descendants(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                       Dim open = Descendants(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open")
+                       ConsoleHost.Later(f, Sub()
+                                                name.Text = Path.GetDirectoryName(file()) : open.PerformClick()
+                                                name.Text = file() : open.PerformClick()
+                                            End Sub)
+                       Return True
                    End If
                    Return Confirm(f)
                End Function
