@@ -41,18 +41,7 @@ Partial Public Class Main
             ' For SMTP delivery, one connection is opened for the whole run and shared by every
             ' message. It is closed after the loop.
             If Not email.Item("DeliverViaPOP") Then
-                'send out all mail via SMTP - reset SMTP server
-                SmtpClient.Reset()
-                ' SMTPDeliveryServer and its port override the account's SMTPMailServer when set.
-                If Not IsDBNull(email.Item("SMTPDeliveryServer")) Then
-                    SmtpClient.HostName = email.Item("SMTPDeliveryServer")
-                    SmtpClient.RemotePort = email.Item("SMTPDeliveryPortNumber")
-                Else
-                    SmtpClient.HostName = email.Item("SMTPMailServer")
-                    SmtpClient.RemotePort = email.Item("SMTPPortNumber")
-                End If
-                SmtpClient.Blocking = True
-                SmtpClient.Connect()
+                connectdelivery(email)
             End If
             ' Only rows queued for this account are taken.
             For Each emailname In Ds_Process1.EmailStore.Select("OkToDeliver = True AND FromAccount = " & email.Item("ID"), "", DataViewRowState.CurrentRows)
@@ -243,6 +232,8 @@ Partial Public Class Main
                     End If
                     If errortemprecievers.Length > 0 Then 'deliver via SMTP
                         If checksmtpdestinations(email, emailname, errortemprecievers, "", "") = False Then
+                            ' A forward to a local domain's ForwardTo (checksmtpdestinations) closes the shared session.
+                            If Not SmtpClient.Connected Then connectdelivery(email)
                             ' A return of 0 counts as success; anything else is logged with
                             ' LastError.
                             If SmtpClient.SendMessage(mailuser, emailsonly(errortemprecievers), Application.StartupPath + "\tempmail.eml") = 0 Then
@@ -309,6 +300,22 @@ pagecont:
         End Try
         ' This runs after the Try, so the buttons are re-enabled even when delivery throws.
         enablebuttons()
+    End Sub
+
+    ''' <summary>Opens the run's shared SMTP session with the account's delivery server.</summary>
+    Private Sub connectdelivery(ByVal email As DataRow)
+        'send out all mail via SMTP - reset SMTP server
+        SmtpClient.Reset()
+        ' SMTPDeliveryServer and its port override the account's SMTPMailServer when set.
+        If Not IsDBNull(email.Item("SMTPDeliveryServer")) Then
+            SmtpClient.HostName = email.Item("SMTPDeliveryServer")
+            SmtpClient.RemotePort = email.Item("SMTPDeliveryPortNumber")
+        Else
+            SmtpClient.HostName = email.Item("SMTPMailServer")
+            SmtpClient.RemotePort = email.Item("SMTPPortNumber")
+        End If
+        SmtpClient.Blocking = True
+        SmtpClient.Connect()
     End Sub
 
     ''' <summary>

@@ -17,7 +17,7 @@ namespace PowerTCP
         public short Action { get; set; }
         public string Address { get; set; }
         public bool Blocking { get; set; } = true;
-        public bool Connected { get; set; }
+        public bool Connected { get => smtp != null && smtp.IsConnected; set { } }
         public string DateStamp { get; set; }
         public bool Debug { get; set; }
         public string Domain { get; set; }
@@ -96,9 +96,7 @@ namespace PowerTCP
         /// </summary>
         public short SendMessage(string From, string Recpient, string FileName)
         {
-            // A send on a closed session connects to HostName:RemotePort first, as the delivery run
-            // goes on sending after a forward has disconnected the shared control.
-            if ((smtp == null || !smtp.IsConnected) && Connect() != 0)
+            if (smtp == null || !smtp.IsConnected)
             {
                 return Fail(10057, ("Not connected. " + ResultString).Trim());
             }
