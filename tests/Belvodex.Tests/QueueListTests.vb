@@ -264,12 +264,10 @@ Public Class QueueListTests
                        ' Mono's dialog opens on the last folder or the desktop, and takes a file only from
                        ' a folder that exists: a typed folder first takes it there, then Open takes the file.
                        Dim name = Descendants(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                       Dim open = Descendants(f).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open")
-                       ConsoleHost.Later(f, Sub()
-                                                name.Text = Path.GetDirectoryName(file()) : open.PerformClick()
-                                                name.Text = file() : open.PerformClick()
-                                            End Sub)
-                       Return True
+                       name.Text = Path.GetDirectoryName(file())
+                       ConsoleHost.Click(f, "Open")
+                       ConsoleHost.Later(f, Sub() name.Text = file())
+                       Return ConsoleHost.Click(f, "Open")
                    End If
                    Return Confirm(f)
                End Function
