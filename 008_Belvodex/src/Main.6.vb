@@ -47,7 +47,13 @@ Partial Public Class Main
 
             ' The password prompt is skipped only when the application is set to start minimised.
             If CBool(GetSetting("BELVODEX", "SetupInformation", "MinimizeOnStartup", CStr(False))) = False Then
-                If checkpassword() = False Then Application.Exit()
+                If checkpassword() = False Then
+                    ' As mnu_quit_Click quits: hidden first, so Main_Closing lets the close go ahead.
+                    NotifyIcon1.Visible = False
+                    Me.Hide()
+                    Application.Exit()
+                    Exit Sub
+                End If
             End If
 
             UltraToolbarsManager1.Tools("mnu_stop").SharedProps.Enabled = False

@@ -105,6 +105,22 @@ Public Class ConsoleTests
         End Using
     End Sub
 
+    ' J21: at start a wrong console password ends the program: no console, no exit notice and no
+    ' registration dialog follow the password entry.
+    <Fact>
+    Public Sub AWrongPasswordAtStartEndsTheProgram()
+        Dim answer As Func(Of Form, Boolean) =
+            Function(f)
+                If Not TypeOf f Is frm_passwordentry Then Return False
+                CType(f, frm_passwordentry).txt_password.Text = "Pw"
+                Return ConsoleHost.Click(f, "OK")
+            End Function
+        Using host As New ConsoleHost(New Dictionary(Of String, String) From {{"Password", general.enc("pw")}}, answer)
+            Assert.False(host.Main.Visible)
+            Assert.Equal("frm_passwordentry", host.Seen.Single().Split(":"c)(0))
+        End Using
+    End Sub
+
     Private Shared Function Wizard(ByVal f As Form, ByVal description As String, ByVal user As String) As Boolean
         Dim w = CType(f, frm_AccountWizard)
         w.txt_description.Text = description : w.txt_fromname.Text = "Ann" : w.txt_fromemail.Text = "ann@example.org"
