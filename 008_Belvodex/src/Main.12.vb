@@ -190,7 +190,13 @@ Partial Public Class Main
                     updatestatus3(ex.Message.ToString)
                 End Try
             End If
+            emailname.Delete()
         Next
+        Try
+            If Not Ds_Process1.GetChanges(DataRowState.Deleted) Is Nothing Then da_emailstore.Update(Ds_Process1.GetChanges(DataRowState.Deleted), "EmailStore")
+        Catch ex As Exception
+            updatestatus3(ex.Message.ToString, "Clear Emails")
+        End Try
     End Sub
 
     Private Sub AccountsMenu_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles AccountsMenu.Popup

@@ -161,14 +161,23 @@ Public Class ConsoleTests
 
             Dim mail As String = Path.Combine(ConsoleHost.Folder, "j3mail")
             File.WriteAllText(mail & ".eml", "Subject: x")
-            Dim row = host.Main.Ds_Process1.EmailStore.NewRow()
-            row("ID") = 301 : row("FromAccount") = CInt(list.Items(0).Text) : row("EmailName") = mail : row("DetectedAsSpam") = False
-            host.Main.Ds_Process1.EmailStore.Rows.Add(row)
+            Dim ds = host.Main.Ds_Process1
+            For Each account In {0, 1} ' a stored mail of each account
+                Dim row = ds.EmailStore.NewRow()
+                row("ID") = 301 + account : row("FromAccount") = CInt(list.Items(account).Text) : row("EmailName") = mail : row("DetectedAsSpam") = False
+                ds.EmailStore.Rows.Add(row)
+            Next
+            host.Main.da_emailstore.Update(ds, "EmailStore") : ds.EmailStore.AcceptChanges()
             list.Items(0).Selected = True
             host.Main.AccountDelete.PerformClick()
             Assert.Equal({"Home"}, list.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text).ToArray())
             Assert.False(File.Exists(mail & ".eml"))
-            Assert.Equal(1, host.Main.Ds_Process1.MailServers.Rows.Count)
+            Assert.Equal(1, ds.MailServers.Rows.Count)
+            Dim stored As New ds_Process
+            host.Main.da_emailstore.Fill(stored, "EmailStore")
+            For Each table As DataTable In {ds.EmailStore, stored.EmailStore} ' the other account's mail stays
+                Assert.Equal({302}, table.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("ID"))).ToArray())
+            Next
         End Using
     End Sub
 
