@@ -88,7 +88,7 @@ Partial Public Class SetupInformation
         frm.Text = "New Domain"
         frm.Description.Text = "Domain :"
         If frm.ShowDialog = DialogResult.OK Then
-            If Not frm.Text Is Nothing Then
+            If frm.entryvalue.Text <> "" Then
                 therow = Ds_setup1.LocalDomains.NewRow
                 therow.Item("localdomains") = frm.entryvalue.Text
                 Ds_setup1.LocalDomains.Rows.Add(therow)
@@ -165,7 +165,7 @@ Partial Public Class SetupInformation
         frm.Text = "New Attachment"
         frm.Description.Text = "Attachment :"
         If frm.ShowDialog = DialogResult.OK Then
-            If Not frm.Text Is Nothing Then
+            If frm.entryvalue.Text <> "" Then
                 therow = Ds_setup1.Attachments.NewRow
                 therow.Item("AttachmentExt") = frm.entryvalue.Text
                 Ds_setup1.Attachments.Rows.Add(therow)

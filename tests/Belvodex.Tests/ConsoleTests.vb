@@ -227,7 +227,7 @@ Public Class ConsoleTests
     ' restart.
     <Fact>
     Public Sub SetupSavesEverySettingAndReadsItBackAfterARestart()
-        Dim entries As New Queue(Of String)({"bob@local.test", "old.test", "exe", "scr"})
+        Dim entries As New Queue(Of String)({"bob@local.test", "old.test", "", "exe", "scr", ""}) ' an empty entry adds nothing
         Dim script As Action(Of SetupInformation) = Nothing
         Dim answer As Func(Of Form, Boolean) =
             Function(f)
@@ -263,7 +263,7 @@ Public Class ConsoleTests
                              s.ValidateChildren()
                              s.txt_pingserver.Text = "127.0.0.1:20850"
                              UserClick(s.chk_connectiontest)
-                             s.mnu_domainadd.PerformClick() : s.mnu_domainadd.PerformClick()
+                             s.mnu_domainadd.PerformClick() : s.mnu_domainadd.PerformClick() : s.mnu_domainadd.PerformClick()
                              s.domainlist.SelectedIndex = 1 : s.mnu_domaindelete.PerformClick()
                              s.domainlist.SelectedIndex = 0 : s.emaildomainextended.PerformClick()
                              Dim user = Application.OpenForms.OfType(Of frm_UserManagement).Single()
@@ -271,7 +271,7 @@ Public Class ConsoleTests
                              user.chk_forwardmail.Checked = True : user.txt_forwardto.Text = "carol@example.org"
                              user.Button1.PerformClick()
                              ShowPage(s.scanattachments) : s.scanattachments.Checked = True
-                             s.mnu_attachmentadd.PerformClick() : s.mnu_attachmentadd.PerformClick()
+                             s.mnu_attachmentadd.PerformClick() : s.mnu_attachmentadd.PerformClick() : s.mnu_attachmentadd.PerformClick()
                              s.lst_attachments.SelectedIndex = 1 : s.mnu_attachmentdelete.PerformClick()
                              Dim pages = CType(s.WindowDockingArea3.Pane, Infragistics.Win.UltraWinDock.DockableGroupPane).Panes
                              pages(1).Activate()
