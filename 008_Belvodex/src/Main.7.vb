@@ -133,14 +133,17 @@ Partial Public Class Main
                         stack = getattachmentpaths(emailname)
                         If stack IsNot Nothing AndAlso stack.Count > 0 Then
                             For currentpart = 0 To MailMessage.PartCount - 1
+                                ' The For upper bound was fixed when the loop started, but
+                                ' DeletePart lowers PartCount. Stopping past the new last index
+                                ' keeps Part from being set past the end.
+                                If currentpart > MailMessage.PartCount - 1 Then Exit For
                                 MailMessage.Part = currentpart
                                 attachment = ""
                                 attachment = attachmentfilename(MailMessage.Attachment)
                                 If attachment.Length > 0 AndAlso Not attachment.ToUpper.EndsWith(".TXT") Then
-                                    ' The stack is emptied here, so every save location receives
-                                    ' this attachment and the stack is empty after it.
-                                    Do While stack.Count > 0
-                                        saveattachmentlocation = stack.Pop
+                                    ' Every save location receives this attachment; the stack
+                                    ' stays whole for the attachments after it.
+                                    For Each saveattachmentlocation In stack
                                         ' Each location gets a subfolder named from stripemail of
                                         ' the sender address.
                                         saveattachmentlocation = saveattachmentlocation & "\" + stripemail(emailname.Item("emailemail"))
@@ -162,15 +165,13 @@ Partial Public Class Main
                                         Catch ex As Exception
 
                                         End Try
-                                    Loop
+                                    Next
                                     ' The part is removed after every save location has been
                                     ' tried, even when ExtractFile failed, because extract errors
                                     ' are swallowed above.
                                     MailMessage.DeletePart()
-                                    ' The For upper bound was fixed when the loop started, but
-                                    ' DeletePart lowers PartCount. Stopping at the new last index
-                                    ' keeps Part from being set past the end.
-                                    If currentpart = MailMessage.PartCount - 1 Then Exit For
+                                    ' The next part now stands at this index: look at it again.
+                                    currentpart -= 1
                                 End If
                             Next currentpart
                             If htmlbody.Length > 0 Then

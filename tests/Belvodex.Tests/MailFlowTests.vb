@@ -32,9 +32,12 @@ Public Class MailFlowTests
         If attachment Is Nothing Then
             text = head & "Content-Type: text/plain" & vbCrLf & vbCrLf & body & vbCrLf
         Else
-            text = head & "Content-Type: multipart/mixed; boundary=""b1""" & vbCrLf & vbCrLf & "--b1" & vbCrLf & "Content-Type: text/plain" & vbCrLf & vbCrLf & body & vbCrLf &
-                "--b1" & vbCrLf & "Content-Type: application/octet-stream" & vbCrLf & "Content-Disposition: attachment; filename=""" & attachment & """" & vbCrLf &
-                "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf & "cGF5bG9hZA==" & vbCrLf & "--b1--" & vbCrLf
+            text = head & "Content-Type: multipart/mixed; boundary=""b1""" & vbCrLf & vbCrLf & "--b1" & vbCrLf & "Content-Type: text/plain" & vbCrLf & vbCrLf & body & vbCrLf
+            For Each name As String In attachment.Split(","c) ' one part a name, comma separated
+                text &= "--b1" & vbCrLf & "Content-Type: application/octet-stream" & vbCrLf & "Content-Disposition: attachment; filename=""" & name & """" & vbCrLf &
+                    "Content-Transfer-Encoding: base64" & vbCrLf & vbCrLf & "cGF5bG9hZA==" & vbCrLf
+            Next
+            text &= "--b1--" & vbCrLf
         End If
         File.WriteAllText(Path.Combine(box, Guid.NewGuid().ToString("N") & ".eml"), text)
     End Sub
@@ -165,7 +168,8 @@ Public Class MailFlowTests
     End Sub
 
     ' J7: SMTP delivery: a bad attachment type is deleted before delivery; mail for a local domain
-    ' address is forwarded with its prefix, copied to the user's mailbox and its attachment saved;
+    ' address is forwarded with its prefix, copied to the user's mailbox and each of its attachments
+    ' saved, listed on the summary page and taken out of the mail;
     ' spam goes to badmail.
     <Fact>
     Public Sub J7_DeliverScansAttachmentsForwardsLocalMailAndMovesSpamToBadmail()
@@ -175,7 +179,7 @@ Public Class MailFlowTests
             Dim saved As String = Path.Combine(ConsoleHost.Folder, "saved")
             If Directory.Exists(saved) Then Directory.Delete(saved, True)
             Mail(box, "Ann <ann@ok.test>", "inbox@home.test", "Tool", attachment:="tool.exe")
-            Mail(box, "Ann <ann2@ok.test>", "Bob <bob@local.test>", "Report", attachment:="report.pdf")
+            Mail(box, "Ann <ann2@ok.test>", "Bob <bob@local.test>", "Report", attachment:="report.pdf,photo.jpg,sheet.doc")
             Mail(box, "Spam <spam@bad.test>", "inbox@home.test", "Buy")
             Dim account As DataRow = AddAccount(host.Main, "inbox", 20504, sink.Port)
             Dim ds = host.Main.Ds_Process1
@@ -202,8 +206,14 @@ Public Class MailFlowTests
             Assert.DoesNotContain("filename=""tool.exe""", tool)
             Dim forward As String = sink.Find("Subject: FW: Report").Single()
             Assert.Contains("<fwd@else.test>", forward)
-            Assert.Single(Directory.GetFiles(bob))
-            Assert.True(File.Exists(Path.Combine(saved, "ann2@ok.test", "report.pdf")))
+            Dim copy As String = File.ReadAllText(Directory.GetFiles(bob).Single())
+            Dim summary As String = File.ReadAllText(Path.Combine(ConsoleHost.Folder, "belvodex.htm"))
+            For Each attached In {"report.pdf", "photo.jpg", "sheet.doc"}
+                Assert.True(File.Exists(Path.Combine(saved, "ann2@ok.test", attached)), attached)
+                Assert.Contains("'>" & attached & "</a>", summary)
+                Assert.DoesNotContain("filename=""" & attached, copy)
+            Next
+            Assert.Contains("belvodex.htm", copy)
             Dim spam As DataRow = Store(host.Main, "spam@bad.test")
             Dim name As String = CStr(spam("EmailName"))
             Assert.True(File.Exists(Path.Combine(ConsoleHost.Folder, "badmail", name.Substring(name.LastIndexOf("\") + 1) & ".eml")))
