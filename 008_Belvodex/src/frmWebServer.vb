@@ -41,13 +41,13 @@ Public Class frmWebServer
         Else
 
             Try
-                ' WEBIP and WEBPort are read from the saved settings. A missing WEBIP, or the
-                ' value "(Any)", listens on all local addresses. A missing WEBPort defaults to
+                ' WEBIP and WEBPORT are read from the saved settings. A missing WEBIP, or the
+                ' value "(Any)", listens on all local addresses. A missing WEBPORT defaults to
                 ' 8010, and a non-numeric port throws into the Catch below.
                 If GetSetting("BELVODEX", "SetupInformation", "WEBIP", "(Any)") = "(Any)" Then
-                    server1.Listen(Convert.ToInt32(GetSetting("BELVODEX", "SetupInformation", "WEBPort", CStr(8010))))
+                    server1.Listen(Convert.ToInt32(GetSetting("BELVODEX", "SetupInformation", "WEBPORT", CStr(8010))))
                 Else
-                    server1.Listen(GetSetting("BELVODEX", "SetupInformation", "WEBIP", "(Any)"), Convert.ToInt32(GetSetting("BELVODEX", "SetupInformation", "WEBPort", CStr(8010))))
+                    server1.Listen(GetSetting("BELVODEX", "SetupInformation", "WEBIP", "(Any)"), Convert.ToInt32(GetSetting("BELVODEX", "SetupInformation", "WEBPORT", CStr(8010))))
                 End If
             Catch ex As Exception
 

@@ -234,7 +234,7 @@ Public Class ServerTests
     ' any other name gets 404; page names are matched in any case, the root is today's page.
     <Fact>
     Public Sub WebServerFromTheTrayServesReportsAndImages()
-        Using host As New ConsoleHost(New Dictionary(Of String, String) From {{"WEBIP", "127.0.0.1"}, {"WEBPort", CStr(WebPort)}})
+        Using host As New ConsoleHost(New Dictionary(Of String, String) From {{"WEBIP", "127.0.0.1"}, {"WEBPORT", CStr(WebPort)}})
             host.Main.addtoblacklist("@junk.test")
             host.Main.mnu_webserver2.PerformClick()
             Assert.True(host.Main.mnu_webserver2.Checked)
