@@ -142,11 +142,15 @@ namespace Infragistics.Win.UltraWinGrid
     public class UltraGridLayout
     {
         readonly UltraGrid grid;
+        List<Tuple<string, int, int>> loaded;
+        DataGridViewColumn loadedOnto;
 
         internal UltraGridLayout(UltraGrid grid)
         {
             this.grid = grid;
             Bands = new BandsCollection(new UltraGridBand(grid));
+            // Mono makes a grid's columns anew when it is first shown: the loaded layout is applied to them again.
+            grid.view.DataBindingComplete += (sender, e) => { if (grid.view.Columns.Count > 0 && grid.view.Columns[0] != loadedOnto) Apply(); };
         }
 
         public BandsCollection Bands { get; }
@@ -175,11 +179,19 @@ namespace Infragistics.Win.UltraWinGrid
                 for (int count = reader.ReadInt32(); count > 0; count--)
                     saved.Add(Tuple.Create(reader.ReadString(), reader.ReadInt32(), reader.ReadInt32()));
             }
+            loaded = saved;
+            Apply();
+        }
+
+        void Apply()
+        {
+            if (loaded == null) return;
             // Each column in saved order goes to the end. Mono re-sorts on the value set and renumbers,
             // so only Count (past the last) moves a column there without a tie; .NET wants Count - 1.
             var columns = grid.view.Columns;
+            if (columns.Count > 0) loadedOnto = columns[0];
             int end = Type.GetType("Mono.Runtime") != null ? columns.Count : columns.Count - 1;
-            foreach (var entry in saved.OrderBy(e => e.Item2))
+            foreach (var entry in loaded.OrderBy(e => e.Item2))
             {
                 if (!columns.Contains(entry.Item1)) continue;
                 columns[entry.Item1].Width = entry.Item3;

@@ -226,7 +226,8 @@ Public Class QueueListTests
         End Using
     End Sub
 
-    ' J13: each grid's layout is saved to its own file, read back at the next start, and reset.
+    ' J13: each grid's layout is saved to its own file, read back at the next start (it holds when a
+    ' grid's tab is shown later), and reset.
     <Fact>
     Public Sub EachGridLayoutIsSavedReadAtStartAndReset()
         Dim grids As New List(Of String) From {"v", "s", "d"}
@@ -242,6 +243,10 @@ Public Class QueueListTests
         Next
         Using host As New ConsoleHost()
             Dim m = host.Main
+            For pane = 0 To 2 ' the spam and delivered lists' tabs are first shown after the layouts are read
+                m.WindowDockingArea1.Pane.Panes(pane).Activate()
+                ConsoleHost.Pump(200)
+            Next
             For Each g In New UltraGrid() {m.ValidationQue, m.SpamList, m.DeliveredList}
                 Assert.Equal(225, CType(g.Controls(0), DataGridView).Columns("EmailSubject").Width)
             Next
