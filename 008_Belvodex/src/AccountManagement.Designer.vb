@@ -26,9 +26,6 @@ Partial Class AccountManagement
     Friend WithEvents txt_fromemail As System.Windows.Forms.TextBox
     Friend WithEvents Label4 As System.Windows.Forms.Label
     Friend WithEvents num_checkinterval As System.Windows.Forms.NumericUpDown
-    Friend WithEvents chk_donotcheck As System.Windows.Forms.CheckBox
-    Friend WithEvents chk_expires As System.Windows.Forms.CheckBox
-    Friend WithEvents dtp_validto As System.Windows.Forms.DateTimePicker
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents txt_popserver As System.Windows.Forms.TextBox
@@ -72,9 +69,6 @@ Partial Class AccountManagement
         Me.txt_fromemail = New System.Windows.Forms.TextBox
         Me.Label4 = New System.Windows.Forms.Label
         Me.num_checkinterval = New System.Windows.Forms.NumericUpDown
-        Me.chk_donotcheck = New System.Windows.Forms.CheckBox
-        Me.chk_expires = New System.Windows.Forms.CheckBox
-        Me.dtp_validto = New System.Windows.Forms.DateTimePicker
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.Label5 = New System.Windows.Forms.Label
         Me.txt_popserver = New System.Windows.Forms.TextBox
@@ -121,9 +115,6 @@ Partial Class AccountManagement
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.dtp_validto)
-        Me.GroupBox1.Controls.Add(Me.chk_expires)
-        Me.GroupBox1.Controls.Add(Me.chk_donotcheck)
         Me.GroupBox1.Controls.Add(Me.num_checkinterval)
         Me.GroupBox1.Controls.Add(Me.Label4)
         Me.GroupBox1.Controls.Add(Me.txt_fromemail)
@@ -134,7 +125,7 @@ Partial Class AccountManagement
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Location = New System.Drawing.Point(8, 8)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(288, 180)
+        Me.GroupBox1.Size = New System.Drawing.Size(288, 128)
         Me.GroupBox1.TabIndex = 0
         Me.GroupBox1.Text = "Account"
         '
@@ -203,29 +194,6 @@ Partial Class AccountManagement
         Me.num_checkinterval.Size = New System.Drawing.Size(72, 20)
         Me.num_checkinterval.TabIndex = 3
         '
-        'chk_donotcheck
-        '
-        Me.chk_donotcheck.Location = New System.Drawing.Point(16, 124)
-        Me.chk_donotcheck.Name = "chk_donotcheck"
-        Me.chk_donotcheck.Size = New System.Drawing.Size(260, 20)
-        Me.chk_donotcheck.TabIndex = 4
-        Me.chk_donotcheck.Text = "Do not check this account"
-        '
-        'chk_expires
-        '
-        Me.chk_expires.Location = New System.Drawing.Point(16, 150)
-        Me.chk_expires.Name = "chk_expires"
-        Me.chk_expires.Size = New System.Drawing.Size(92, 20)
-        Me.chk_expires.TabIndex = 5
-        Me.chk_expires.Text = "Expires on :"
-        '
-        'dtp_validto
-        '
-        Me.dtp_validto.Location = New System.Drawing.Point(112, 150)
-        Me.dtp_validto.Name = "dtp_validto"
-        Me.dtp_validto.Size = New System.Drawing.Size(168, 20)
-        Me.dtp_validto.TabIndex = 6
-        '
         'GroupBox2
         '
         Me.GroupBox2.Controls.Add(Me.chk_smtpserveronly)
@@ -238,7 +206,7 @@ Partial Class AccountManagement
         Me.GroupBox2.Controls.Add(Me.Label6)
         Me.GroupBox2.Controls.Add(Me.txt_popserver)
         Me.GroupBox2.Controls.Add(Me.Label5)
-        Me.GroupBox2.Location = New System.Drawing.Point(8, 192)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 140)
         Me.GroupBox2.Name = "GroupBox2"
         Me.GroupBox2.Size = New System.Drawing.Size(288, 180)
         Me.GroupBox2.TabIndex = 1

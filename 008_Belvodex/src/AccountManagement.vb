@@ -40,9 +40,6 @@ Public Class AccountManagement
         txt_fromname.Text = Convert.ToString(row("FromName"))
         txt_fromemail.Text = Convert.ToString(row("FromEmail"))
         num_checkinterval.Value = number(row("CheckInterval"), 5)
-        chk_donotcheck.Checked = flag(row("DoNotCheck"))
-        chk_expires.Checked = flag(row("Expires"))
-        If Not IsDBNull(row("AccountValidTo")) Then dtp_validto.Value = CDate(row("AccountValidTo"))
 
         txt_popserver.Text = Convert.ToString(row("PopMailServer"))
         num_popport.Value = number(row("PopPortNumber"), 110)
@@ -74,7 +71,7 @@ Public Class AccountManagement
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim connection As New OleDb.OleDbConnection(general.getsource())
         Dim command As New OleDb.OleDbCommand("UPDATE MailServers SET Description = ?, FromName = ?, FromEmail = ?, CheckInterval = ?, " & _
-            "DoNotCheck = ?, Expires = ?, AccountValidTo = ?, PopMailServer = ?, PopPortNumber = ?, UserName = ?, [Password] = ?, " & _
+            "PopMailServer = ?, PopPortNumber = ?, UserName = ?, [Password] = ?, " & _
             "httpmail = ?, SMTPServerOnlyAccount = ?, SMTPMailServer = ?, SMTPPortNumber = ?, SMTPAuth = ?, SMTPUserName = ?, " & _
             "SMTPPassword = ?, smtphttpmail = ?, UseOutgoingSMTPSettings = ?, DeliverViaPOP = ?, DeliverViaSMTP = ?, " & _
             "SMTPDeliveryServer = ?, SMTPDeliveryPortNumber = ? WHERE ID = ?", connection)
@@ -86,9 +83,6 @@ Public Class AccountManagement
             .AddWithValue("FromName", txt_fromname.Text)
             .AddWithValue("FromEmail", Trim(txt_fromemail.Text))
             .AddWithValue("CheckInterval", CInt(num_checkinterval.Value))
-            .AddWithValue("DoNotCheck", chk_donotcheck.Checked)
-            .AddWithValue("Expires", chk_expires.Checked)
-            .AddWithValue("AccountValidTo", dtp_validto.Value)
             .AddWithValue("PopMailServer", Trim(txt_popserver.Text))
             .AddWithValue("PopPortNumber", CInt(num_popport.Value))
             .AddWithValue("UserName", username)

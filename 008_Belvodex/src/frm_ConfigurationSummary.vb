@@ -81,7 +81,6 @@ Public Class frm_ConfigurationSummary
         sb.Append(vbCrLf & "ACCOUNTS (" & ds.Tables("MailServers").Rows.Count & ")" & vbCrLf)
         For Each row In ds.Tables("MailServers").Rows
             sb.Append(vbCrLf & "Account #" & row("ID") & " : " & Convert.ToString(row("Description")) & vbCrLf)
-            addline(sb, "  Do Not Check", yesno(row("DoNotCheck")))
             addline(sb, "  Check Every (Minutes)", Convert.ToString(row("CheckInterval")))
             addline(sb, "  Last Checked", Convert.ToString(row("LastChecked")))
             addline(sb, "  POP Server", Convert.ToString(row("PopMailServer")) & ":" & Convert.ToString(row("PopPortNumber")))
