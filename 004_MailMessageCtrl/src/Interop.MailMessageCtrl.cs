@@ -60,7 +60,8 @@ namespace MailMessageCtrl
             System.Threading.Monitor.Enter(this);
             try
             {
-                int eventItemCount = m_aEventSinkHelpers.Count;
+                // No list before the first add or after the last remove: nothing to remove.
+                int eventItemCount = m_aEventSinkHelpers == null ? 0 : m_aEventSinkHelpers.Count;
                 int i = 0;
                 if (eventItemCount > 0)
                 {
