@@ -20,6 +20,7 @@ Public Class Connection
 
     Private m_BoxDir As String = ""     'the root directory for pop client boxes
     Private m_BoxSize As Long = 0       'the size of the users mail box in bytes
+    Private m_DeletedCount As Long = 0  'the messages marked deleted in this session
     Private m_MessageDir As String = "" 'the directory containing the users messages
     Private m_Messages As ArrayList     'the users messages
     Private m_AdminDir As String        'the admin directory
@@ -100,7 +101,7 @@ Public Class Connection
                                 End If
                                 GetListing()
                                 Response = ByteUtil.GetAsciiBytes( _
-                                    String.Concat("+OK ", m_Messages.Count.ToString, " ", m_BoxSize.ToString, Constants.vbCrLf))
+                                    String.Concat("+OK ", (m_Messages.Count - m_DeletedCount).ToString, " ", m_BoxSize.ToString, Constants.vbCrLf))
                             Else
                                 Response = ByteUtil.GetAsciiBytes("-ERR Illegal Command" & Constants.vbCrLf)
                             End If
@@ -433,6 +434,8 @@ directorycreated:
                 Return "-ERR no such msg" & Constants.vbCrLf
             Else
                 Msg.Deleted = True
+                m_DeletedCount += 1
+                m_BoxSize -= Msg.Size
                 Return "+OK msg deleted" & Constants.vbCrLf
             End If
         End If
@@ -495,7 +498,8 @@ directorycreated:
     Private Function CheckAuthorization(ByVal Username As String, ByVal Password As String) As Boolean
 
         If Not IsInsideBoxDir(Username) Then Return False
-        If GetPassword(Username) = Password Then
+        ' String.Equals, not =: = takes Nothing (no readable password) as equal to an empty PASS.
+        If String.Equals(GetPassword(Username), Password) Then
             'set the message dir
             m_MessageDir = m_BoxDir & "\" & Username & "\" & "messages"
             Return Directory.Exists(m_MessageDir) 'message dir has to exist
@@ -513,7 +517,7 @@ directorycreated:
             Return crypto.CryptoUtil.Decrypt(FileUtil.GetFileText(m_BoxDir & "\" & Username & "\passwd"))
         Catch
         End Try
-        Return ""
+        Return Nothing
     End Function
 
     'checks that the user's box directory lies within the box root directory

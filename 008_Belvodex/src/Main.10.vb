@@ -261,6 +261,7 @@ Partial Public Class Main
 
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Process Now")
+            If timecheck = True Then Timer1.Start()
         End Try
 
     End Sub
@@ -335,11 +336,11 @@ Partial Public Class Main
             End If
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Email Store Update - Accept Email")
+            ' The unsaved edits stay pending for the next save.
+            Exit Sub
         End Try
 
         Try
-            ' This runs even when Update failed, after which the table treats the unsaved edits as
-            ' saved.
             Ds_Process1.EmailStore.AcceptChanges()
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Email Store - Accept Changes")
@@ -437,6 +438,8 @@ Partial Public Class Main
             da_emailstore.Update(Ds_Process1.GetChanges(DataRowState.Deleted))
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Clear - Update")
+            ' The deletions stay pending for the next save.
+            Exit Sub
         End Try
 
         Try
@@ -525,9 +528,10 @@ Partial Public Class Main
             da_emailstore.Update(Ds_Process1.GetChanges(DataRowState.Deleted))
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "DClear All")
+            ' The deletions stay pending for the next save.
+            Exit Sub
         End Try
 
-        ' This runs outside the try, so the deleted rows are accepted even when Update failed.
         Ds_Process1.EmailStore.AcceptChanges()
     End Sub
 

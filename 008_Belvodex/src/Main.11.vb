@@ -154,6 +154,7 @@ Partial Public Class Main
             myOleDbCommand.ExecuteNonQuery()
             myOleDbConn.Close()
         Catch ex As Exception
+            myOleDbConn.Close()
         End Try
     End Sub
     Private Sub MenuItem31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -337,7 +338,8 @@ Partial Public Class Main
                     themessage = myfile.ReadToEnd
                     myfile.Close()
                 Catch
-                    Exit Sub
+                    ' Ends the run through the outer Catch, so the zone value is still restored.
+                    Throw
                 End Try
                 ' The From header is stored twice: stripped for emailemail, which checkques
                 ' matches against, and raw for emailfrom.
@@ -386,12 +388,14 @@ Partial Public Class Main
                 Catch myerror As Exception
                     updatestatus3(myerror.Message.ToString, "Retrieve Mail Via Http 2")
                 End Try
-                ' Adds the file length in bytes to emailskbreceived.
-                myrow.Item("emailskbreceived") = myrow.Item("emailskbreceived") + FileLen(Application.StartupPath & "\" & myrow.Item("PopMailServer") & "\" & userfolder & "_" & newrow.Item("ID") & ".eml")
+                ' Adds the file length in bytes to emailskbreceived, read from the temp file, which
+                ' is there even when the copy failed.
+                myrow.Item("emailskbreceived") = myrow.Item("emailskbreceived") + FileLen(Application.StartupPath & "\tempmail.eml")
 
 
 
-                Ds_Process1.EmailStore.AcceptChanges()
+                ' Only the row saved above is marked saved; other pending edits stay for their save.
+                newrow.AcceptChanges()
                 updatestatus("Deleting Message " & index & " from " & myrow.Item("popmailserver"))
                 Body = MyMailClient.deletemail(MailData)
 

@@ -256,7 +256,8 @@ Partial Public Class Main
         Dim s As FileStream
         ' The mode letter forms the file name, e.g. "v" gives vlayout.lyt. This must match the
         ' names readlayout loads.
-        s = New FileStream(Application.StartupPath & "\" & mode & "layout.lyt", FileMode.OpenOrCreate)
+        ' Create empties an existing file, so a shorter layout leaves none of the old one behind.
+        s = New FileStream(Application.StartupPath & "\" & mode & "layout.lyt", FileMode.Create)
         s.Seek(0, SeekOrigin.Begin)
 
         ' Only "v", "s" and "d" write a layout. Any other value leaves the file without new data.
@@ -301,6 +302,7 @@ Partial Public Class Main
 
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Read Layout")
+            If s IsNot Nothing Then s.Close()
         End Try
 
     End Sub
@@ -438,6 +440,7 @@ Partial Public Class Main
             sre.Close()
         Catch
             MsgBox("Error Unable To Find Today Template.", MsgBoxStyle.Critical, "Notice ...")
+            connection.Close()
             ' Without a template the function returns Nothing and no query runs.
             Exit Function
         End Try
@@ -448,6 +451,7 @@ Partial Public Class Main
 
         ds.Clear()
         da_process.Fill(ds, "EmailStore")
+        connection.Close()
 
         ' Fill made the table as "EmailStore". Table lookup by name ignores case when only one
         ' table matches, so "emailstore" finds it.
@@ -481,6 +485,7 @@ Partial Public Class Main
             sre.Close()
         Catch
             MsgBox("Error Unable To Find Today Template.", MsgBoxStyle.Critical, "Notice ...")
+            connection.Close()
             Exit Function
         End Try
 
@@ -491,6 +496,7 @@ Partial Public Class Main
 
         ds.Clear()
         da_process.Fill(ds, "EmailStore")
+        connection.Close()
 
         For Each row In ds.Tables("emailstore").Rows
             ' The address is HTML-encoded because it comes from mail headers. The count is a
@@ -521,6 +527,7 @@ Partial Public Class Main
             sre.Close()
         Catch
             MsgBox("Error Unable To Find Today Template.", MsgBoxStyle.Critical, "Notice ...")
+            connection.Close()
             Exit Function
         End Try
 
@@ -530,6 +537,7 @@ Partial Public Class Main
 
         ds.Clear()
         da_process.Fill(ds, "EmailStore")
+        connection.Close()
 
         For Each row In ds.Tables("emailstore").Rows
             ' The marker must be present in top10spammers.htm, or Insert throws on index -1.

@@ -158,7 +158,7 @@ Public Class PopMessage
     Public Function ToArray() As Byte()
         Dim bytMsg() As Byte = ByteUtil.ByteReplace(GetFileBytes(m_Filename), vbCrLf & ".", vbCrLf & "..")
         If bytMsg Is Nothing Then Return Nothing
-        If Not (bytMsg(bytMsg.Length - 2) = 13) And Not (bytMsg(bytMsg.Length - 1) = 10) Then
+        If Not (bytMsg(bytMsg.Length - 2) = 13 And bytMsg(bytMsg.Length - 1) = 10) Then
             ByteUtil.ByteCat(bytMsg, ByteUtil.GetAsciiBytes(vbCrLf))
         End If
         Return bytMsg
@@ -175,7 +175,7 @@ Public Class PopMessage
         Dim bytBodyLines As Byte() = ByteUtil.BytesUpToToken(arMsg(1), vbCrLf, LineCount)
         If bytBodyLines Is Nothing Then Return bytMsg
         ByteUtil.ByteCat(bytMsg, bytBodyLines)
-        If Not (bytMsg(bytMsg.Length - 2) = 13) And Not (bytMsg(bytMsg.Length - 1) = 10) Then
+        If Not (bytMsg(bytMsg.Length - 2) = 13 And bytMsg(bytMsg.Length - 1) = 10) Then
             ByteUtil.ByteCat(bytMsg, ByteUtil.GetAsciiBytes(vbCrLf))
         End If
         Return bytMsg

@@ -21,7 +21,7 @@ Partial Public Class Main
     tostrip = tostrip.Replace(">", "")
 
     If InStr(tostrip, " ") > 0 Then
-      tostrip = Mid(tostrip, 1, InStr(tostrip, " "))
+      tostrip = Mid(tostrip, 1, InStr(tostrip, " ") - 1)
 
     End If
 
@@ -150,7 +150,9 @@ Partial Public Class Main
                           MsgBox("Unable To Read tempmail.eml, Please ensure if you are running virus software you exclude the (BELVODEX) folder from real time protection as it inteferes with mail processing.", MsgBoxStyle.Exclamation, "Notice ...")
                           enablebuttons()
                           ' Leaves the whole run. This message and the later ones stay on the
-                          ' server, because DeleteMessage is never reached.
+                          ' server, because DeleteMessage is never reached; Disconnect commits the
+                          ' deletions of the messages stored before it.
+                          PopClient.Disconnect()
                           Exit Sub
                       End Try
 
@@ -164,6 +166,7 @@ Partial Public Class Main
                       Catch FinalException As Exception
                           MsgBox("Unable To Read tempmail.eml, Please ensure if you are running virus software you exclude the (BELVODEX) folder from real time protection as it inteferes with mail processing.", MsgBoxStyle.Exclamation, "Notice ...")
                           enablebuttons()
+                          PopClient.Disconnect()
                           Exit Sub
                       End Try
 
@@ -237,12 +240,13 @@ Partial Public Class Main
                           updatestatus3(FinalException.Message.ToString, "Error Copying Temp File")
                       End Try
 
-                      ' If the copy failed, this throws, and the outer handler ends the run.
+                      ' If the copy failed, this throws, and the outer handler ends the run (after
+                      ' disconnecting, so the messages stored before it are deleted on the server).
                       accountrow("emailskbreceived") += FileLen(Application.StartupPath & "\" & PopClient.HostName & "\" & datestamp & "_" & emailrow("ID") & ".eml")
 
                       ' Marks the row as saved, so the next GetChanges(Added) does not send it
-                      ' again.
-                      Ds_Process1.EmailStore.AcceptChanges()
+                      ' again; other pending edits stay for their own save.
+                      emailrow.AcceptChanges()
 
                       updatestatus("Deleting Message " & m_SelectedMsg & " from " & accountrow("popmailserver"))
                   Else
@@ -266,6 +270,7 @@ Partial Public Class Main
           End If
       Catch FinalException As Exception
           updatestatus3(FinalException.Message.ToString, "Retrieve Mail - Main Loop")
+          PopClient.Disconnect()
       End Try
 
       enablebuttons()

@@ -202,6 +202,7 @@ Partial Public Class Main
                                         End If ' end whitelist keywords
                                     Catch ex As Exception
                                         updatestatus("Process Mail - Case Else") '224
+                                        updatestatus3(ex.Message.ToString, "Process Mail - Case Else")
                                     End Try
                             End Select
                         End If

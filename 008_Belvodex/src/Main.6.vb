@@ -167,7 +167,7 @@ Partial Public Class Main
             updatestatus("Reading Delivery Receipt / Validation Request.")
             Try
                 ' Templates are read as Windows-1252. If a file is missing, only a message is
-                ' shown and startup continues with whatever is in content.
+                ' shown and startup continues with that template empty.
                 Dim reader As New StreamReader(Application.StartupPath & "\validationrequest.txt", System.Text.Encoding.GetEncoding(1252))
                 content = reader.ReadToEnd
                 reader.Close()
@@ -182,6 +182,7 @@ Partial Public Class Main
                 reader.Close()
             Catch
                 MsgBox("Error Unable To Find Delivery Receipt Message.", MsgBoxStyle.Critical, "Notice ...")
+                content = ""
             End Try
             general.msg_deliveryreceipt = content
 
@@ -253,7 +254,7 @@ Partial Public Class Main
 
             Try
                 If DeliveredList.Rows.Count > 0 Then DeliveredList.Rows(0).Activate()
-            Catch ex As ExecutionEngineException
+            Catch ex As Exception
                 updatestatus3(ex.Message.ToString)
             End Try
 
@@ -483,7 +484,8 @@ Partial Public Class Main
             End If
         End If
 
-        If found Then
+        ' An empty sender counts as blacklisted but matched no entry, so no entry gets the hit.
+        If found And email.Length > 0 Then
             Dim dr As DataRow
 
             ListBox2.SelectedIndex = CInt(index)

@@ -141,6 +141,7 @@ Partial Public Class Main
                                 attachment = ""
                                 attachment = attachmentfilename(MailMessage.Attachment)
                                 If attachment.Length > 0 AndAlso Not attachment.ToUpper.EndsWith(".TXT") Then
+                                    Dim saved As Boolean = False
                                     ' Every save location receives this attachment; the stack
                                     ' stays whole for the attachments after it.
                                     For Each saveattachmentlocation In stack
@@ -159,19 +160,21 @@ Partial Public Class Main
                                             If IO.File.Exists(saveattachmentlocation & "\" & attachment) Then
                                                 Kill(saveattachmentlocation & "\" & attachment)
                                             End If
-                                            MailMessage.ExtractFile(saveattachmentlocation & "\" & attachment)
+                                            If MailMessage.ExtractFile(saveattachmentlocation & "\" & attachment) <> 0 Then Throw New IO.IOException("Unable to save " & saveattachmentlocation & "\" & attachment)
+                                            saved = True
                                             htmlbody += "<br>Attachment for " & attachment & " Saved In <a href='file://" & saveattachmentlocation & "'>" & saveattachmentlocation & "</a><br>"
                                             htmlbody += "To Open File Click Here <a href='file://" & saveattachmentlocation & "\" & attachment & "'>" & attachment & "</a><br>"
                                         Catch ex As Exception
-
+                                            updatestatus3(ex.Message.ToString, "Deliver Mail - Save Attachment")
                                         End Try
                                     Next
-                                    ' The part is removed after every save location has been
-                                    ' tried, even when ExtractFile failed, because extract errors
-                                    ' are swallowed above.
-                                    MailMessage.DeletePart()
-                                    ' The next part now stands at this index: look at it again.
-                                    currentpart -= 1
+                                    ' The part is removed once a save location holds it; when none
+                                    ' does, it stays in the message so it is not lost.
+                                    If saved Then
+                                        MailMessage.DeletePart()
+                                        ' The next part now stands at this index: look at it again.
+                                        currentpart -= 1
+                                    End If
                                 End If
                             Next currentpart
                             If htmlbody.Length > 0 Then
@@ -298,6 +301,7 @@ pagecont:
             updatestatus("Deliver Mail Process Completed")
         Catch ex As Exception
             updatestatus3(ex.Message.ToString(), "Deliver Mail - Overall Trap.")
+            SmtpClient.Disconnect()
         End Try
         ' This runs after the Try, so the buttons are re-enabled even when delivery throws.
         enablebuttons()

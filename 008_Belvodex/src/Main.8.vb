@@ -57,11 +57,12 @@ Partial Public Class Main
             End If
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Delete_Click3")
+            ' The unsaved changes stay pending for the next save.
+            Exit Sub
         End Try
         Try
             ' The adapter updated a copy from GetChanges, so the rows here are still Modified or
-            ' Deleted. Without AcceptChanges they would be sent again on the next save. If Update
-            ' threw above, this still runs, and the pending changes are dropped from the dataset.
+            ' Deleted. Without AcceptChanges they would be sent again on the next save.
             Me.Ds_Process1.EmailStore.AcceptChanges()
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Delete_Click5")
@@ -96,6 +97,8 @@ Partial Public Class Main
             End If
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "SingleAccept1")
+            ' The unsaved flags stay pending for the next save.
+            Exit Sub
         End Try
         Try
             Me.Ds_Process1.EmailStore.AcceptChanges()
@@ -352,6 +355,7 @@ Partial Public Class Main
         Me.Ds_Process1.MailServers.Rows.Add(newrow)
         AddHandler Me.da_MailServers.RowUpdated, New OleDbRowUpdatedEventHandler(AddressOf OnRowUpdated)
         Me.da_MailServers.Update(Me.Ds_Process1.GetChanges(DataRowState.Added), "MailServers")
+        RemoveHandler Me.da_MailServers.RowUpdated, New OleDbRowUpdatedEventHandler(AddressOf OnRowUpdated)
         ' The new row's id is copied from idnew once Update returns. idnew must hold the inserted
         ' key by then, because the account dialog opens on this id.
         newrow("id") = Me.idnew

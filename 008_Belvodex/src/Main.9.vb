@@ -130,6 +130,7 @@ Partial Public Class Main
             strg.Close()
         Catch
             MsgBox("Error Unable To Find Delivery Receipt Message.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "Notice ...")
+            holdstring = ""
         End Try
         msg_deliveryreceipt = holdstring
 
@@ -203,7 +204,9 @@ Partial Public Class Main
                 If checkdomains(holdstring) = True Then
                     finalstring = finalstring & Mid(emailstring, CInt(startpoint), CInt(atpos - startpoint)) & ", "
                 End If
-                startpoint = atpos + 2
+                ' Past the comma and the space after it, when there is one.
+                startpoint = atpos + 1
+                If Mid(emailstring, CInt(startpoint), 1) = " " Then startpoint += 1
             Else
                 holdstring = stripemail(Mid(emailstring, CInt(startpoint)))
                 If checkdomains(holdstring) = True Then
@@ -359,8 +362,7 @@ Partial Public Class Main
                     End If
                 Next
                 ' The Modified and Deleted flags are separate bits, so adding them selects both.
-                ' Only the EmailStore table is written and accepted here, which leaves BlackList
-                ' changes pending for the next update.
+                ' Only the EmailStore table is written and accepted here; BlackList follows.
                 If Ds_Process1.GetChanges(DataRowState.Modified + DataRowState.Deleted) IsNot Nothing Then
                     Try
                         da_emailstore.Update(Ds_Process1.GetChanges(DataRowState.Modified + DataRowState.Deleted), "EmailStore")
@@ -372,6 +374,7 @@ Partial Public Class Main
                 If Ds_Process1.GetChanges(DataRowState.Deleted) IsNot Nothing Then
                     Try
                         da_BlackList.Update(Ds_Process1.GetChanges(DataRowState.Modified + DataRowState.Deleted), "BlackList")
+                        Ds_Process1.BlackList.AcceptChanges()
                     Catch ex As Exception
                         updatestatus3(ex.Message.ToString, "Check Expires - Black List Update")
                     End Try

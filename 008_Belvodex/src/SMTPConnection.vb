@@ -39,8 +39,9 @@ Public Class smtpConnection
                 If IsLine = True Then
 
                     command = command.Substring(0, command.Length - 2)
-                    Dim smtpcommand() As String = command.Split(":"c)
-                    messagecommand = Trim(UCase(smtpcommand(0).Substring(0, 4)))
+                    ' The added ":" gives a command without one an empty argument.
+                    Dim smtpcommand() As String = (command & ":").Split(":"c)
+                    messagecommand = Trim(UCase(Strings.Left(smtpcommand(0), 4)))
                     mainprocess.UpdateStatus2(command)
                     Select Case messagecommand
                         Case "HELO"
@@ -89,14 +90,15 @@ Public Class smtpConnection
 
                         Case "SIZE"
 
-                            Response = ByteUtil.GetAsciiBytes("250 Ok")
+                            Response = ByteUtil.GetAsciiBytes("250 Ok" + vbCrLf)
 
                         Case "DATA"
-                            mailMessage = mailMessage.Substring(0, mailMessage.Length - 1)
+                            If mailMessage.Length > 0 Then mailMessage = mailMessage.Substring(0, mailMessage.Length - 1)
                             recipientList = mailMessage
                             mailrecipient = mainprocess.extractemails(mailMessage)
                             If mailrecipient.Length = 0 Then
                                 mainprocess.UpdateStatus2("No Valid Recipients Found " + recipientList)
+                                Response = ByteUtil.GetAsciiBytes("554 No Valid Recipients." + vbCrLf)
                             Else
                                 mainprocess.UpdateStatus2("Real Message Recipients " + mailMessage)
                                 Response = ByteUtil.GetAsciiBytes("354 Start mail input; end with <CRLF>.<CRLF>" + vbCrLf)
@@ -114,6 +116,8 @@ Public Class smtpConnection
                                 mainprocess.UpdateStatus2("SMTP Message Received.")
                                 Response = ByteUtil.GetAsciiBytes("250 Ok Message Received." + vbCrLf)
                             End If
+                            ' DATA ends the transaction: the next message starts with no recipients.
+                            mailMessage = ""
 
                         Case "QUIT"
                             Response = ByteUtil.GetAsciiBytes("221 GoodBye from (BELVODEX) http://www.mailfilter.example" + vbCrLf)
@@ -178,7 +182,7 @@ Public Class smtpConnection
 
     End Sub
     Private Function outputmessage(ByVal message As String) As String
-        Dim filename As String = "S" + Format(Now, "ddMMyyyyhhmmss") + message.Length.ToString + ".eml"
+        Dim filename As String = "S" + Format(Now, "ddMMyyyyHHmmssfff") + message.Length.ToString + ".eml"
         Dim writer As New System.IO.StreamWriter(System.Windows.Forms.Application.StartupPath + "\" + filename, False, System.Text.Encoding.GetEncoding(1252)) ' create writer for message file
         writer.Write(message)
         writer.Close()

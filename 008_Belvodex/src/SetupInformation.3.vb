@@ -94,6 +94,7 @@ Partial Public Class SetupInformation
                 Ds_setup1.LocalDomains.Rows.Add(therow)
                 AddHandler da_localdomains.RowUpdated, New System.Data.OleDb.OleDbRowUpdatedEventHandler(AddressOf OnRowUpdated)
                 da_localdomains.Update(Ds_setup1.GetChanges(DataRowState.Added), "localdomains")
+                RemoveHandler da_localdomains.RowUpdated, New System.Data.OleDb.OleDbRowUpdatedEventHandler(AddressOf OnRowUpdated)
                 ' The update ran on the copy returned by GetChanges, so this row never got the
                 ' generated key; idnew, set by OnRowUpdated during the Update call, is copied in
                 ' by hand.
@@ -346,9 +347,10 @@ Partial Public Class SetupInformation
         If chk_connectiontest.Checked = True Then
             If MsgBox("The Connection To Your Ping Server Is About To Be Tested.  This Could Take Up To A Minute and (BELVODEX) May Become Unresponsive During That Time", MsgBoxStyle.Question + MsgBoxStyle.OKCancel, "Notice ...") = MsgBoxResult.Ok Then
                 ' The field is expected to hold only a host name; the scheme is added here.
-                Dim theuri As New Uri("http://" & txt_pingserver.Text)
-                Dim wReq As System.Net.WebRequest = System.Net.WebRequest.Create(theuri)
                 Try
+                    ' Inside the Try, so a name that makes no address is reported like a failed test.
+                    Dim theuri As New Uri("http://" & txt_pingserver.Text)
+                    Dim wReq As System.Net.WebRequest = System.Net.WebRequest.Create(theuri)
                     ' 2000 ms, so an unreachable server fails after about two seconds.
                     wReq.Timeout = 2000
                     Dim pReq As System.Net.WebResponse = wReq.GetResponse()

@@ -86,23 +86,28 @@ Public Class WebConnection
                             End Try
 
 
-                            m_Tcp.Send(GetResponseHeader(temp_file_stream))
+                            Try
+                                m_Tcp.Send(GetResponseHeader(temp_file_stream))
 
-                            ' Copy in 2048-byte chunks and send only BytesRead bytes, so a
-                            ' 5000-byte file goes out as 2048, 2048 and 904 bytes.
-                            Dim Buf(2047) As Byte
-                            Dim BytesRead As Integer
-                            BytesRead = temp_file_stream.Read(Buf, 0, Buf.Length)
-                            While BytesRead > 0
-                                m_Tcp.Send(Buf, 0, BytesRead, Net.Sockets.SocketFlags.None)
+                                ' Copy in 2048-byte chunks and send only BytesRead bytes, so a
+                                ' 5000-byte file goes out as 2048, 2048 and 904 bytes.
+                                Dim Buf(2047) As Byte
+                                Dim BytesRead As Integer
                                 BytesRead = temp_file_stream.Read(Buf, 0, Buf.Length)
-                            End While
+                                While BytesRead > 0
+                                    m_Tcp.Send(Buf, 0, BytesRead, Net.Sockets.SocketFlags.None)
+                                    BytesRead = temp_file_stream.Read(Buf, 0, Buf.Length)
+                                End While
 
-                            temp_file_stream.Close()
+                            Finally
+                                ' Closed also when a send fails on a dropped client.
+                                temp_file_stream.Close()
+                            End Try
 
                     End Select
                 End If
-            Else
+                ' Headers cut off before their blank line leave no file open: nothing is sent.
+            ElseIf temp_file_stream IsNot Nothing Then
 
                 m_Tcp.Send(GetResponseHeader(temp_file_stream))
 

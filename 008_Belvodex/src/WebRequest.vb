@@ -29,7 +29,8 @@ Public Class WebRequest
         'Split into 3 parts seperated by spaces (if possible)
         Parts = Temp.Split(CType(" ", Char()), 3)
         m_Action = Parts(0).ToUpper
-        m_Filename = Parts(1).ToLower
-        m_Version = Parts(2).ToUpper
+        ' A request line may lack the version (or the path): that part is empty.
+        m_Filename = If(Parts.Length > 1, Parts(1).ToLower, "")
+        m_Version = If(Parts.Length > 2, Parts(2).ToUpper, "")
     End Sub
 End Class

@@ -155,7 +155,8 @@ Public Class frmWebServer
             Me.BeginInvoke(New UiDelegate(AddressOf AppendStatus), _
                            StringToObjectArray(msg))
         Finally
-
+            ' Execute closes the socket when it returns; this closes it when Execute throws.
+            e.Tcp.Close()
 
             ' This runs whether Execute returns or throws, so each endpoint added above is always
             ' removed from the list.

@@ -137,8 +137,10 @@ Partial Public Class Main
                             ' InStr is 1-based, so InStr + 8 used as a 0-based index lands one
                             ' character past the colon, normally the space. For example, "Subject:
                             ' Hi" with prefix "FW: " becomes "Subject: FW: Hi". Only the first
-                            ' "Subject:" in the file gets the prefix.
-                            filetext = filetext.Insert(InStr(filetext, "Subject:") + 8, pre)
+                            ' "Subject:" in the file, in any case, gets the prefix; with none the
+                            ' message goes unchanged.
+                            Dim subjectpos As Integer = InStr(filetext, "Subject:", CompareMethod.Text)
+                            If subjectpos > 0 Then filetext = filetext.Insert(subjectpos + 8, pre)
                             ' The prefixed copy goes to a separate file, so tempmail2.eml stays
                             ' unprefixed for the mailbox copies.
                             Dim myWriter As New System.IO.StreamWriter(Application.StartupPath & "\tempmail3.eml", False, System.Text.Encoding.GetEncoding(1252))
@@ -351,8 +353,9 @@ Partial Public Class Main
         Dim dr As DataRow
         Try
             For Each dr In Ds_Process1.MailServers.Rows
-                dr.Item("password") = crypto.CryptoUtil.Encrypt(dr.Item("password"))
-                dr.Item("smtppassword") = crypto.CryptoUtil.Encrypt(dr.Item("smtppassword"))
+                ' & "" makes a null password the empty string, which Encrypt keeps as it is.
+                dr.Item("password") = crypto.CryptoUtil.Encrypt(dr.Item("password") & "")
+                dr.Item("smtppassword") = crypto.CryptoUtil.Encrypt(dr.Item("smtppassword") & "")
                 If dr.Item("deliverviapop") = True Then
 
                     Try
@@ -379,13 +382,13 @@ Partial Public Class Main
         For Each dr In Ds_Process1.LocalDomains.Rows
             Try
 
-                If IsDBNull("userpassword") Then
+                If IsDBNull(dr.Item("userpassword")) Then
                     dr.Item("Userpassword") = ""
                 End If
-                If IsDBNull("username") Then
+                If IsDBNull(dr.Item("username")) Then
                     dr.Item("username") = ""
                 End If
-                If Not IsDBNull("userpassword") Then
+                If Not IsDBNull(dr.Item("userpassword")) Then
                     dr.Item("userpassword") = crypto.CryptoUtil.Encrypt(dr.Item("userpassword"))
                     Try
                         Dim sw As New System.IO.StreamWriter(Application.StartupPath & "\boxes\" & dr.Item("Username") & "\passwd", False)

@@ -321,19 +321,26 @@ Public Class ConsoleTests
         End Using
     End Sub
 
-    ' J20: a ping server that does not answer unticks the connection test.
+    ' J20: a ping server that does not answer, or a name that makes no address, unticks the
+    ' connection test.
     <Fact>
     Public Sub TheConnectionTestFailsWithoutAnAnsweringServer()
-        Dim checkedafter As Boolean = True
+        Dim checkedafter As Boolean = True, badchecked As Boolean = True
         Dim answer As Func(Of Form, Boolean) =
             Function(f)
                 If TypeOf f Is SetupInformation Then
                     Dim s = CType(f, SetupInformation)
                     ConsoleHost.Later(f, Sub()
-                                             s.txt_pingserver.Text = "127.0.0.1:20851"
-                                             UserClick(s.chk_connectiontest)
-                                             checkedafter = s.chk_connectiontest.Checked
-                                             s.Close()
+                                             Try
+                                                 s.txt_pingserver.Text = "127.0.0.1:20851"
+                                                 UserClick(s.chk_connectiontest)
+                                                 checkedafter = s.chk_connectiontest.Checked
+                                                 s.txt_pingserver.Text = "bad host"
+                                                 UserClick(s.chk_connectiontest)
+                                                 badchecked = s.chk_connectiontest.Checked
+                                             Finally
+                                                 s.Close()
+                                             End Try
                                          End Sub)
                     Return True
                 End If
@@ -343,6 +350,7 @@ Public Class ConsoleTests
         Using host As New ConsoleHost(Nothing, answer)
             Tool(host, "Setup ...")
             Assert.False(checkedafter)
+            Assert.False(badchecked)
             Assert.Equal("False", Setting("ConnectionTest"))
         End Using
     End Sub

@@ -178,8 +178,9 @@ Public Class MailFlowTests
             Dim bob As String = Mailbox("bob", "x")
             Dim saved As String = Path.Combine(ConsoleHost.Folder, "saved")
             If Directory.Exists(saved) Then Directory.Delete(saved, True)
+            Directory.CreateDirectory(Path.Combine(saved, "ann2@ok.test", "kept.zip")) ' a folder: this one can't be saved
             Mail(box, "Ann <ann@ok.test>", "inbox@home.test", "Tool", attachment:="tool.exe")
-            Mail(box, "Ann <ann2@ok.test>", "Bob <bob@local.test>", "Report", attachment:="report.pdf,photo.jpg,sheet.doc")
+            Mail(box, "Ann <ann2@ok.test>", "Bob <bob@local.test>", "Report", attachment:="report.pdf,photo.jpg,kept.zip,sheet.doc")
             Mail(box, "Spam <spam@bad.test>", "inbox@home.test", "Buy")
             Dim account As DataRow = AddAccount(host.Main, "inbox", 20504, sink.Port)
             Dim ds = host.Main.Ds_Process1
@@ -214,6 +215,7 @@ Public Class MailFlowTests
                 Assert.DoesNotContain("filename=""" & attached, copy)
             Next
             Assert.Contains("belvodex.htm", copy)
+            Assert.Contains("filename=""kept.zip""", copy)
             Dim spam As DataRow = Store(host.Main, "spam@bad.test")
             Dim name As String = CStr(spam("EmailName"))
             Assert.True(File.Exists(Path.Combine(ConsoleHost.Folder, "badmail", name.Substring(name.LastIndexOf("\") + 1) & ".eml")))
@@ -298,6 +300,7 @@ Public Class MailFlowTests
 
             Assert.True(late("DetectedAsSpam") AndAlso late("OkToDeliver") AndAlso Not late("Pending"))
             Assert.True(recent("WaitingReply"))
+            Assert.Null(ds.BlackList.GetChanges()) ' the purge is saved, not left pending
             Dim saved As New ds_Process
             host.Main.da_emailstore.Fill(saved, "EmailStore")
             host.Main.da_BlackList.Fill(saved, "BlackList")

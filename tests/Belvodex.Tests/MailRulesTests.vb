@@ -96,6 +96,7 @@ Public Class MailRulesTests
     <Theory>
     <InlineData("Ann <ann@local.test>, Cy <cy@far.test>, Bob <bob@other.test>", "Ann <ann@local.test>, Bob <bob@other.test>")>
     <InlineData("Cy <cy@far.test>, Al <al@other.test>", "")>
+    <InlineData("ann@local.test,bob@other.test", "ann@local.test, bob@other.test")>
     <InlineData("", "")>
     Public Sub ExtractemailsKeepsLocalRecipients(ByVal text As String, ByVal expected As String)
         Assert.Equal(expected, main.extractemails(text))
@@ -114,6 +115,7 @@ Public Class MailRulesTests
         Assert.True(main.checkblacklist("x@spam.test", True))
         Assert.False(main.checkblacklist("x@spam.test.org"))
         Assert.True(main.checkblacklist(""))
+        Assert.True(main.checkblacklist("", True))
         Assert.Equal(1, CInt(main.Ds_Process1.WhiteList.Select("WhiteList = '@friends.test'")(0)("Hits")))
         Assert.Equal(1, CInt(main.Ds_Process1.BlackList.Select("BlackList = '@spam.test'")(0)("Hits")))
         Assert.Equal(-1, main.findinwhitelist("bob@ok.test"))

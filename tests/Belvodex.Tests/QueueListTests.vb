@@ -88,6 +88,18 @@ Public Class QueueListTests
         File.Delete(Path.Combine(dir, "opened"))
     End Function
 
+    ''' <summary>
+    ''' Clicks the item while the database's EmailStore table is away, so the item's save fails and
+    ''' its changes must stay pending; then puts the table back and saves them.
+    ''' </summary>
+    Private Shared Sub WhileSaveFails(ByVal host As ConsoleHost, ByVal item As MenuItem)
+        host.Main.sqlexecute("ALTER TABLE EmailStore RENAME TO EmailStoreAway")
+        item.PerformClick()
+        host.Main.sqlexecute("ALTER TABLE EmailStoreAway RENAME TO EmailStore")
+        Assert.NotNull(host.Main.Ds_Process1.EmailStore.GetChanges())
+        host.Main.da_emailstore.Update(host.Main.Ds_Process1, "EmailStore")
+    End Sub
+
     Private Shared ReadOnly Confirm As Func(Of Form, Boolean) = Function(f) f.Text = "Confirm ..." AndAlso ConsoleHost.Click(f, "Yes")
 
     ' J10: accept (and whitelist), accept only, delete (and blacklist), delete only, the sender's
@@ -159,7 +171,7 @@ Public Class QueueListTests
             Assert.Equal(ann.File, Opened(open))
 
             Dim annspam As String = ann.File
-            m.acceptemail.PerformClick()
+            WhileSaveFails(host, m.acceptemail)
             Assert.False(File.Exists(annspam))
             Assert.True(File.Exists(ann.Name & ".eml"))
             Assert.True(Stored(ann)("OkToDeliver") AndAlso Not Stored(ann)("DetectedAsSpam"))
@@ -180,7 +192,7 @@ Public Class QueueListTests
             Assert.True(Listed(m.ListBox2, "@bad.test"))
 
             Dim danfile As String = dan.File
-            m.Clear.PerformClick()
+            WhileSaveFails(host, m.Clear)
             Assert.Null(Stored(dan))
             Assert.False(File.Exists(danfile))
 
@@ -218,7 +230,7 @@ Public Class QueueListTests
             Assert.Null(Stored(ann))
             Assert.False(File.Exists(annfile))
 
-            m.mnu_dclearall.PerformClick()
+            WhileSaveFails(host, m.mnu_dclearall)
             Assert.Null(Stored(cat))
             Assert.False(File.Exists(cat.File))
             Assert.NotNull(Stored(bob)) ' re-queued, not delivered yet
@@ -231,6 +243,8 @@ Public Class QueueListTests
     <Fact>
     Public Sub EachGridLayoutIsSavedReadAtStartAndReset()
         Dim grids As New List(Of String) From {"v", "s", "d"}
+        Dim older As String = Path.Combine(ConsoleHost.Folder, "vlayout.lyt")
+        File.WriteAllText(older, New String("x"c, 20000)) ' a longer layout saved before
         Using host As New ConsoleHost()
             Dim m = host.Main
             For Each g In New UltraGrid() {m.ValidationQue, m.SpamList, m.DeliveredList}
@@ -241,6 +255,7 @@ Public Class QueueListTests
         For Each g In grids
             Assert.True(File.Exists(Path.Combine(ConsoleHost.Folder, g & "layout.lyt")))
         Next
+        Assert.True(New FileInfo(older).Length < 20000)
         Using host As New ConsoleHost()
             Dim m = host.Main
             For pane = 0 To 2 ' the spam and delivered lists' tabs are first shown after the layouts are read

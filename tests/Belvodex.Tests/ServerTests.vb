@@ -147,11 +147,14 @@ Public Class ServerTests
     <Fact>
     Public Sub PopCommandsRefuseDeletedAndMissingMessages()
         Mailbox("Subject: one" & vbCrLf & vbCrLf & "a" & vbCrLf, "Subject: two" & vbCrLf & vbCrLf & "b" & vbCrLf)
+        Directory.CreateDirectory(Path.Combine(ConsoleHost.Folder, "boxes", "nopasswd", "messages"))
         Using host As New ConsoleHost(New Dictionary(Of String, String) From {{"POPIP", "127.0.0.1"}, {"POPServerPort", CStr(PopPort)}})
             host.Main.MenuItem16.PerformClick()
             Using client As New Peer(PopPort)
                 Assert.Equal("-ERR Illegal Command", client.Ask("STAT"))
                 Assert.Equal("-ERR Illegal Command", client.Ask("LIST"))
+                client.Ask("USER nopasswd") ' a mailbox without its passwd file takes no password
+                Assert.Equal("-ERR Authorization failed", client.Ask("PASS "))
                 client.Ask("USER ann")
                 client.Ask("PASS pw")
                 Assert.Equal("-ERR Illegal Command", client.Ask("NOOP"))
@@ -195,6 +198,10 @@ Public Class ServerTests
                 Assert.StartsWith("250 ", client.Ask("RCPT TO:<ann@example.org>"))
                 Assert.StartsWith("354 ", client.Ask("DATA"))
                 Assert.Equal("250 Ok Message Received.", client.Ask("Subject: by smtp" & vbCrLf & vbCrLf & "..dot" & vbCrLf & "."))
+                client.Ask("MAIL FROM:<pal@unknown.test>") ' a second message in the same session
+                client.Ask("RCPT TO:<ann@example.org>")
+                Assert.StartsWith("354 ", client.Ask("DATA"))
+                Assert.Equal("250 Ok Message Received.", client.Ask("Subject: second" & vbCrLf & vbCrLf & "hi" & vbCrLf & "."))
                 Assert.StartsWith("221 ", client.Ask("QUIT"))
             End Using
             host.Main.clearsmtpque()
@@ -203,6 +210,7 @@ Public Class ServerTests
             Assert.True(CBool(row("Pending")))
             Assert.Equal("pal@unknown.test", row("EmailEmail"))
             Assert.EndsWith(vbCrLf & ".dot", File.ReadAllText(row("EmailName") & ".eml"))
+            Assert.Equal("<ann@example.org>", host.Main.Ds_Process1.EmailStore.Select("EmailSubject = 'second'").Single()("EmailTo"))
             host.Main.mnu_SMTPServer2.PerformClick()
             Assert.False(general.frm_smtpserver.server1.Active)
         End Using
@@ -248,6 +256,17 @@ Public Class ServerTests
                 Dim answer As String = HttpGet(page.Key)
                 Assert.True(answer.Contains(page.Value), page.Key & ": " & answer)
             Next
+            Using client As New TcpClient("127.0.0.1", WebPort) ' a request without its version
+                client.ReceiveTimeout = 10000
+                client.GetStream().Write(Latin1.GetBytes("GET /today.htm" & vbCrLf & vbCrLf), 0, 18)
+                Assert.Contains("Emails Received", New StreamReader(client.GetStream(), Latin1).ReadToEnd())
+            End Using
+            Using client As New TcpClient("127.0.0.1", WebPort) ' the client leaves before its blank line
+                client.ReceiveTimeout = 10000
+                client.GetStream().Write(Latin1.GetBytes("GET /today.htm HTTP/1.0" & vbCrLf), 0, 25)
+                client.Client.Shutdown(SocketShutdown.Send)
+                Assert.Equal("", New StreamReader(client.GetStream(), Latin1).ReadToEnd())
+            End Using
             Dim gif As String = HttpGet("/images/blank.gif")
             Assert.Contains("Content-Type: image/gif", gif)
             Assert.EndsWith(Latin1.GetString(File.ReadAllBytes(Path.Combine(ConsoleHost.Folder, "root", "images", "blank.gif"))), gif)
@@ -270,7 +289,14 @@ Public Class ServerTests
         Try
             Using host As New ConsoleHost()
                 AddAccount(host, True)
+                Dim earlier As DataRow = host.Main.Ds_Process1.EmailStore.NewRow()
+                earlier("EmailEmail") = "old@far.test" : earlier("EmailSubject") = "Old" : earlier("FromAccount") = 1 : earlier("EmailDateReceived") = Now
+                earlier("Pending") = False : earlier("WaitingReply") = False : earlier("Delivered") = True : earlier("DetectedAsSpam") = False : earlier("OkToDeliver") = False
+                host.Main.Ds_Process1.EmailStore.Rows.Add(earlier)
+                host.Main.da_emailstore.Update(host.Main.Ds_Process1, "EmailStore")
+                earlier("EmailSubject") = "Old, edited" ' an edit not saved yet
                 host.Main.MenuItem1.PerformClick()
+                Assert.Equal(DataRowState.Modified, earlier.RowState) ' retrieving saves only its own rows
                 host.Main.MenuItem4.PerformClick()
                 Dim row As DataRow = host.Main.Ds_Process1.EmailStore.Select("EmailSubject = 'via web'").Single()
                 Assert.True(CBool(row("WaitingReply")))
