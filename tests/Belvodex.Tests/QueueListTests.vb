@@ -283,11 +283,19 @@ Public Class QueueListTests
                    If f.Text = "Open" Then
                        ' Mono's dialog opens on the last folder or the desktop, and takes a file only from
                        ' a folder that exists: a typed folder first takes it there, then Open takes the file.
+                       ' Mono's dialog hangs when it leaves a folder whose listing it is still filling, so
+                       ' each step waits a tick, and the file is typed again until the dialog has closed.
                        Dim name = Descendants(f).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
-                       name.Text = Path.GetDirectoryName(file())
-                       ConsoleHost.Click(f, "Open")
-                       ConsoleHost.Later(f, Sub() name.Text = file())
-                       Return ConsoleHost.Click(f, "Open")
+                       Dim steps As Integer = 0
+                       Dim again As New Timer With {.Interval = 400}
+                       AddHandler again.Tick, Sub()
+                                                  If Not f.Visible Then again.Dispose() : Return
+                                                  name.Text = If(steps = 0, Path.GetDirectoryName(file()), file())
+                                                  steps += 1
+                                                  ConsoleHost.Click(f, "Open")
+                                              End Sub
+                       again.Start()
+                       Return True
                    End If
                    Return Confirm(f)
                End Function
@@ -311,7 +319,10 @@ Public Class QueueListTests
     End Function
 
     Private Shared Function ImportFile(ByVal name As String, ByVal ParamArray lines() As String) As String
-        Dim file As String = Path.Combine(Path.GetTempPath(), "belvodex-" & name & "-" & Process.GetCurrentProcess().Id & ".txt")
+        ' A folder of its own, whose listing the open dialog fills at once.
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "belvodex-import-" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(folder)
+        Dim file As String = Path.Combine(folder, name & ".txt")
         IO.File.WriteAllLines(file, lines)
         Return file
     End Function
