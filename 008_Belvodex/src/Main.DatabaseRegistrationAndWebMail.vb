@@ -526,8 +526,6 @@ Partial Public Class Main
 
 
     Private Sub MenuItem34_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim myprocess As New Process
-        myprocess.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
         ' Affiliate builds open general.forumlink instead of the default forum address.
         If general.affiliate = True Then
             System.Diagnostics.Process.Start("explorer", general.forumlink)

@@ -34,7 +34,7 @@ Partial Public Class Main
     Private Function checksmtpdestinations(ByVal server As DataRow, ByVal dr As DataRow, ByVal toaddress As String, ByVal ccaddress As String, ByVal bccaddress As String) As Boolean
         Dim send_stack As Stack
         send_stack = New Stack
-        Dim drip As DataRow
+        Dim domainrow As DataRow
         Dim tempitem As String
         Dim counter As Integer
         counter = 0
@@ -82,26 +82,26 @@ Partial Public Class Main
                 ' Doubling single quotes keeps the address from breaking the Select filter. The
                 ' match is exact against LocalDomains after stripemail, so a recipient listed more
                 ' than once is handled once per listing.
-                For Each drip In Ds_Process1.LocalDomains.Select("LocalDomains = '" & Replace(tempitem, "'", "''") & "'", "", DataViewRowState.CurrentRows)
+                For Each domainrow In Ds_Process1.LocalDomains.Select("LocalDomains = '" & Replace(tempitem, "'", "''") & "'", "", DataViewRowState.CurrentRows)
 
                     ' DBNull is replaced with "" so the string comparisons below can't throw. This
                     ' also marks the row as modified.
-                    If IsDBNull(drip.Item("username")) Then
-                        drip.Item("username") = ""
+                    If IsDBNull(domainrow.Item("username")) Then
+                        domainrow.Item("username") = ""
                     End If
-                    If IsDBNull(drip.Item("userpassword")) Then
-                        drip.Item("userpassword") = ""
+                    If IsDBNull(domainrow.Item("userpassword")) Then
+                        domainrow.Item("userpassword") = ""
                     End If
-                    If drip.Item("forwardmail") = True Then
-                        If IsDBNull(drip.Item("prefixsubject")) Then
-                            drip.Item("prefixsubject") = ""
+                    If domainrow.Item("forwardmail") = True Then
+                        If IsDBNull(domainrow.Item("prefixsubject")) Then
+                            domainrow.Item("prefixsubject") = ""
                         End If
 
                         ' Web mail is used only when HTTP sending is on and either the outgoing
                         ' SMTP settings or POP delivery is enabled. Every other case goes through
                         ' SmtpClient.
                         If server.Item("smtphttpmail") = True And (server.Item("useoutgoingSMTPSettings") = True Or server.Item("DeliverViaPop") = True) Then
-                            sendmailviahttp(server.Item("smtpusername"), dr.Item("emailemail"), dr.Item("emailfrom"), drip.Item("forwardto"), drip.Item("prefixsubject") & MailMessage.Subject, crypto.CryptoUtil.Decrypt(server.Item("smtppassword")), MailMessage.Text)
+                            sendmailviahttp(server.Item("smtpusername"), dr.Item("emailemail"), dr.Item("emailfrom"), domainrow.Item("forwardto"), domainrow.Item("prefixsubject") & MailMessage.Subject, crypto.CryptoUtil.Decrypt(server.Item("smtppassword")), MailMessage.Text)
                         Else
 
                             ' Reset clears the host, port and credentials left from the previous
@@ -127,7 +127,7 @@ Partial Public Class Main
                             SmtpClient.Connect()
                             ' add forwarded prefix to details
                             Dim pre As String
-                            pre = drip.Item("PrefixSubject")
+                            pre = domainrow.Item("PrefixSubject")
                             ' Code page 1252 is used for both the read and the write, so the bytes
                             ' of the message come through unchanged apart from the inserted
                             ' prefix.
@@ -150,23 +150,23 @@ Partial Public Class Main
 
                             ' A return value of 0 is treated as success. Anything else is reported
                             ' with LastError.
-                            If SmtpClient.SendMessage(dr.Item("emailfrom"), drip.Item("ForwardTo"), Application.StartupPath & "\tempmail3.eml") = 0 Then
-                                updatestatus("Email #" & dr.Item("ID") & " was successfully forwarded to " & drip.Item("forwardto"))
+                            If SmtpClient.SendMessage(dr.Item("emailfrom"), domainrow.Item("ForwardTo"), Application.StartupPath & "\tempmail3.eml") = 0 Then
+                                updatestatus("Email #" & dr.Item("ID") & " was successfully forwarded to " & domainrow.Item("forwardto"))
                             Else
                                 updatestatus("Email #" & dr.Item("ID") & " failed to be sent.  SMTP Error " & SmtpClient.LastError)
                             End If
                             SmtpClient.Disconnect()
                         End If
 
-                        If drip.Item("keeplocalcopy") Then
-                            If drip.Item("username") <> "" And drip.Item("userpassword") <> "" Then
+                        If domainrow.Item("keeplocalcopy") Then
+                            If domainrow.Item("username") <> "" And domainrow.Item("userpassword") <> "" Then
                                 'mailbox 
                                 Try
-                                    updatestatus("Delivering Email #" & dr.Item("ID") & " To " & drip.Item("username") & " POP Mailbox")
+                                    updatestatus("Delivering Email #" & dr.Item("ID") & " To " & domainrow.Item("username") & " POP Mailbox")
                                     ' The mailbox file name is the last path segment of emailname
                                     ' plus ".eml". File.Copy does not overwrite, so an existing
                                     ' file raises an error, which is logged and not counted.
-                                    System.IO.File.Copy(Application.StartupPath & "\tempmail2.eml", Application.StartupPath & "\boxes\" & drip.Item("username") & "\messages\" & Mid(dr.Item("emailname"), InStrRev(dr.Item("emailname"), "\") + 1) & ".eml")
+                                    System.IO.File.Copy(Application.StartupPath & "\tempmail2.eml", Application.StartupPath & "\boxes\" & domainrow.Item("username") & "\messages\" & Mid(dr.Item("emailname"), InStrRev(dr.Item("emailname"), "\") + 1) & ".eml")
                                     counter += 1
                                 Catch ex As Exception
                                     'can be caused by a file that has been moved/deleted since last check
@@ -176,11 +176,11 @@ Partial Public Class Main
                             End If
                         End If
                     Else
-                        If drip.Item("username") <> "" And drip.Item("userpassword") <> "" Then
+                        If domainrow.Item("username") <> "" And domainrow.Item("userpassword") <> "" Then
                             'mailbox 
                             Try
-                                updatestatus("Delivering Email #" & dr.Item("ID") & " To " & drip.Item("username") & " POP Mailbox")
-                                System.IO.File.Copy(Application.StartupPath & "\tempmail2.eml", Application.StartupPath & "\boxes\" & drip.Item("username") & "\messages\" & Mid(dr.Item("emailname"), InStrRev(dr.Item("emailname"), "\") + 1) & ".eml")
+                                updatestatus("Delivering Email #" & dr.Item("ID") & " To " & domainrow.Item("username") & " POP Mailbox")
+                                System.IO.File.Copy(Application.StartupPath & "\tempmail2.eml", Application.StartupPath & "\boxes\" & domainrow.Item("username") & "\messages\" & Mid(dr.Item("emailname"), InStrRev(dr.Item("emailname"), "\") + 1) & ".eml")
                                 counter += 1
                             Catch ex As Exception
                                 'can be caused by a file that has been moved/deleted since last check
@@ -208,24 +208,17 @@ Partial Public Class Main
         End Try
     End Function
     Private Sub dpreview_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles dpreview.Click
-        Dim startitem As Process
-        startitem = New Process()
-        startitem.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
-
-        Dim drider As DataRow
-
-        Dim emailcli As String
-        emailcli = GetSetting("BELVODEX", "SetupInformation", "EmailClient", "Explorer")
+        Dim emailrow As DataRow
         Try
             If DeliveredList.Rows.Count > 0 Then
                 ' IDs of zero or below are skipped. Errors such as having no active row are
                 ' swallowed by the empty Catch.
                 If CDbl(DeliveredList.ActiveRow.Cells("ID").Text) > 0 Then
-                    drider = Ds_Process1.EmailStore.Rows.Find(DeliveredList.ActiveRow.Cells("ID").Text)
+                    emailrow = Ds_Process1.EmailStore.Rows.Find(DeliveredList.ActiveRow.Cells("ID").Text)
                     ' emailname is stored without an extension. The path is wrapped in quotes so
                     ' spaces survive on the explorer command line.
-                    If System.IO.File.Exists(drider("emailname") & ".eml") Then
-                        Process.Start("explorer", Chr(34) & drider("emailname") & ".eml" & Chr(34))
+                    If System.IO.File.Exists(emailrow("emailname") & ".eml") Then
+                        Process.Start("explorer", Chr(34) & emailrow("emailname") & ".eml" & Chr(34))
                     End If
                 End If
 
@@ -247,7 +240,7 @@ Partial Public Class Main
         Dim stacker2 As Stack
         stacker = New Stack
         stacker2 = New Stack
-        Dim drip As DataRow
+        Dim domainrow As DataRow
 
         Dim tempitem As String
         Dim counter As Integer = 0
@@ -286,17 +279,17 @@ Partial Public Class Main
 
             Do While stacker2.Count > 0
                 tempitem = stacker2.Pop
-                For Each drip In Ds_Process1.LocalDomains.Select("LocalDomains = '" & Replace(tempitem, "'", "''") & "'", "", DataViewRowState.CurrentRows)
-                    If IsDBNull(drip.Item("fromname")) Then
-                        drip.Item("fromname") = ""
+                For Each domainrow In Ds_Process1.LocalDomains.Select("LocalDomains = '" & Replace(tempitem, "'", "''") & "'", "", DataViewRowState.CurrentRows)
+                    If IsDBNull(domainrow.Item("fromname")) Then
+                        domainrow.Item("fromname") = ""
                     End If
-                    If IsDBNull(drip.Item("fromemail")) Then
-                        drip.Item("fromemail") = ""
+                    If IsDBNull(domainrow.Item("fromemail")) Then
+                        domainrow.Item("fromemail") = ""
                     End If
-                    If drip.Item("fromname").length > 0 And drip.Item("fromemail").length > 0 Then
+                    If domainrow.Item("fromname").length > 0 And domainrow.Item("fromemail").length > 0 Then
                         counter += 1
-                        stacker.Push(drip.Item("fromemail"))
-                        stacker.Push(drip.Item("fromname"))
+                        stacker.Push(domainrow.Item("fromemail"))
+                        stacker.Push(domainrow.Item("fromname"))
                         ' A second match already rules out a unique sender, so the search stops
                         ' there.
                         If counter = 2 Then Exit Do
@@ -327,13 +320,13 @@ Partial Public Class Main
     End Function
     Private Sub mnu_deliveragain_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_deliveragain.Click
         If DeliveredList.Selected.Rows.Count = 0 Then Exit Sub
-        Dim rodent As DataRow
-        For Each droid As UltraWinGrid.UltraGridRow In DeliveredList.Selected.Rows
-            rodent = Ds_Process1.EmailStore.Rows.Find(droid.Cells("ID").Text)
+        Dim emailrow As DataRow
+        For Each gridrow As UltraWinGrid.UltraGridRow In DeliveredList.Selected.Rows
+            emailrow = Ds_Process1.EmailStore.Rows.Find(gridrow.Cells("ID").Text)
             ' Clearing Delivered and setting OkToDeliver puts the message back in line for
             ' delivery.
-            rodent.Item("oktodeliver") = True
-            rodent.Item("delivered") = False
+            emailrow.Item("oktodeliver") = True
+            emailrow.Item("delivered") = False
         Next
         Try
             ' The changes from the whole dataset go through the EmailStore adapter, but only

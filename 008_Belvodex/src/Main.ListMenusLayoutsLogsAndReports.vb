@@ -81,11 +81,6 @@ Partial Public Class Main
     Private Sub mnu_previewemail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_previewemail.Click
 
         Dim emailname As DataRow
-        Dim explorer As String
-        Dim f As New Process
-
-        f.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
-        explorer = GetSetting("BELVODEX", "SetupInformation", "EmailClient", "Explorer")
 
         Try
             ' The ID text must parse as a number above zero. Empty or non-numeric text throws
@@ -104,11 +99,6 @@ Partial Public Class Main
     Private Sub mnu_spreviewemail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnu_spreviewemail.Click
 
         Dim emailname As DataRow
-        Dim explorer As String
-        Dim f As New Process
-
-        f.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
-        explorer = GetSetting("BELVODEX", "SetupInformation", "EmailClient", "Explorer")
 
         Dim strippedname As String
         Dim z As Long
@@ -146,9 +136,6 @@ Partial Public Class Main
 
     Private Sub mnu_checkforupdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim f As New Process
-
-        f.StartInfo.WindowStyle = ProcessWindowStyle.Maximized
         If affiliate = True Then
             Process.Start("explorer", updatelink)
         Else

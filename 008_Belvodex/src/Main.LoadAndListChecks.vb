@@ -292,15 +292,15 @@ Partial Public Class Main
         End If
 
         ' Now Parse The Email Looking For Allow Domain Entry
-        Dim doamin As String
+        Dim domain As String
         Dim i As Long
         If Not found Then
 
             i = InStr(email, "@", CompareMethod.Text)
             If i > 0 Then
-                doamin = Mid(email, CInt(i))
-                If doamin.Length > 0 Then
-                    index = ListBox1.FindStringExact(doamin)
+                domain = Mid(email, CInt(i))
+                If domain.Length > 0 Then
+                    index = ListBox1.FindStringExact(domain)
                     If Not index < 0 Then found = True
                 End If
             End If
@@ -332,14 +332,14 @@ Partial Public Class Main
         End If
 
         ' Now Parse The Email Looking For Allow Domain Entry
-        Dim doamin As String
+        Dim domain As String
         Dim i As Long
         If Not found Then
             i = InStr(email, "@", CompareMethod.Text)
             If i > 0 Then
-                doamin = Mid(email, CInt(i))
-                If doamin.Length > 0 Then
-                    index = ListBox1.FindStringExact(doamin)
+                domain = Mid(email, CInt(i))
+                If domain.Length > 0 Then
+                    index = ListBox1.FindStringExact(domain)
                     If Not index < 0 Then found = True
                 End If
             End If
@@ -377,7 +377,7 @@ Partial Public Class Main
 
     Function findinwhitelist(ByVal email As Object) As Long
         Dim index As Long
-        Dim doamin As String
+        Dim domain As String
         Dim i As Long
         Dim found As Long = -1
 
@@ -396,9 +396,9 @@ Partial Public Class Main
         If found = -1 Then
             i = InStr(email, "@", CompareMethod.Text)
             If i > 0 Then
-                doamin = Mid(email, CInt(i))
-                If doamin.Length > 0 Then
-                    index = ListBox1.FindStringExact(doamin)
+                domain = Mid(email, CInt(i))
+                If domain.Length > 0 Then
+                    index = ListBox1.FindStringExact(domain)
                     If Not index < 0 Then found = index
                 End If
             End If
@@ -432,15 +432,15 @@ Partial Public Class Main
         End If
 
         ' Now Parse The Email Looking For Allow Domain Entry
-        Dim doamin As String
+        Dim domain As String
         Dim i As Long
         If Not found Then
 
             i = InStr(email, "@", CompareMethod.Text)
             If i > 0 Then
-                doamin = Mid(email, CInt(i))
-                If doamin.Length > 0 Then
-                    index = ListBox2.FindStringExact(doamin)
+                domain = Mid(email, CInt(i))
+                If domain.Length > 0 Then
+                    index = ListBox2.FindStringExact(domain)
                     If Not index < 0 Then found = True
                 End If
             End If
@@ -471,14 +471,14 @@ Partial Public Class Main
         End If
 
         ' Now Parse The Email Looking For Allow Domain Entry
-        Dim doamin As String
+        Dim domain As String
         Dim i As Long
         If Not found Then
             i = InStr(email, "@", CompareMethod.Text)
             If i > 0 Then
-                doamin = Mid(email, CInt(i))
-                If doamin.Length > 0 Then
-                    index = ListBox2.FindStringExact(doamin)
+                domain = Mid(email, CInt(i))
+                If domain.Length > 0 Then
+                    index = ListBox2.FindStringExact(domain)
                     If Not index < 0 Then found = True
                 End If
             End If
@@ -520,7 +520,6 @@ Partial Public Class Main
     ''' no record or the stamp differs; 5 means the keyword was found.
     ''' </summary>
     Function checkstamp(ByVal emailname As Object) As Integer
-        Dim tests As String
         Dim extract As String
         Dim dr As DataRow
         Dim fileln As String
@@ -528,14 +527,12 @@ Partial Public Class Main
         Try
             Dim reader As StreamReader
             reader = File.OpenText(emailname & ".eml")
-            tests = reader.ReadToEnd
+            fileln = reader.ReadToEnd
             reader.Close()
         Catch
             updatestatus("Error Reading In File " & emailname & ".eml")
             Return 1
         End Try
-
-        fileln = tests
 
         ' The keyword test is case-insensitive and runs before the stamp check, so a keyword match
         ' returns 5 even when a stamp is present.
@@ -578,20 +575,17 @@ Partial Public Class Main
     ''' </summary>
     Function checkstamp2(ByVal emailname As Object) As Integer
         Dim fileln As String
-        Dim tests As String
         Dim extract As String
 
         Try
             Dim reader As StreamReader
             reader = File.OpenText(emailname & ".eml")
-            tests = reader.ReadToEnd
+            fileln = reader.ReadToEnd
             reader.Close()
         Catch
             updatestatus("Error Reading In File " & emailname & ".eml")
             Return 2
         End Try
-
-        fileln = tests
 
         extract = Me.extract("(!ID", fileln)
 

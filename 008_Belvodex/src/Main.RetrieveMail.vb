@@ -1,5 +1,4 @@
 Imports crypto.cryptoutil
-Imports SrvGeneral.general
 Imports System.data.oledb
 Imports System.Drawing.Color
 

@@ -224,7 +224,7 @@ Partial Public Class Main
     End Sub
 
     Public Sub processnow()
-        Dim objectr As DataRow
+        Dim accountrow As DataRow
         Dim timecheck As Boolean
 
         If noprocess = True Then
@@ -243,10 +243,10 @@ Partial Public Class Main
                 timecheck = False
             End If
 
-            For Each objectr In Ds_Process1.MailServers.Rows
+            For Each accountrow In Ds_Process1.MailServers.Rows
                 ' The three steps take no argument, so account holds the current server ID while
                 ' they run.
-                account = objectr("ID")
+                account = accountrow("ID")
                 retrievemail()
 
                 Processmail()
@@ -294,7 +294,6 @@ Partial Public Class Main
     Private Sub acceptemail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles acceptemail.Click
         Dim dr As DataRow
         Dim mylistitem As UltraGridRow
-        Dim fn As String
         Dim count As Long
 
         For Each mylistitem In SpamList.Selected.Rows

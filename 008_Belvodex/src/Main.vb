@@ -5,10 +5,8 @@ Imports System.Security.Cryptography
 Imports Infragistics.Win.UltraWinGrid
 Imports Infragistics.Win
 Imports Infragistics.Win.UltraWinToolbars
-Imports Belvodex.BLL
 Imports System.Data.Sql
 Imports System.Data.SqlClient
-Imports Belvodex.Classes
 Imports Infragistics.Win.UltraWinEditors
 Imports System.Web.Mail
 Imports System.Data.OleDb
