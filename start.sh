@@ -3,8 +3,8 @@
 # seeds the registry keys the program opens without creating, and runs Belvodex.exe.
 set -e
 root="$(cd "$(dirname "$0")" && pwd)"
-exe="$root/008_Belvodex/src/bin/Debug/net48/Belvodex.exe"
-[ -e "$exe" ] || dotnet build "$root/008_Belvodex/src/Belvodex.vbproj" -v q -nologo
+exe="$root/Belvodex/bin/Debug/net48/Belvodex.exe"
+[ -e "$exe" ] || dotnet build "$root/Belvodex/Belvodex.vbproj" -v q -nologo
 export MONO_IOMAP=all
 export PATH="$root/stubs/host:$PATH"
 reg="$HOME/.mono/registry/CurrentUser/software/microsoft/windows/currentversion"
