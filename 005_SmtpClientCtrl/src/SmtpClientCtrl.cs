@@ -67,19 +67,19 @@ namespace SmtpClientCtrl
         /// The arguments are passed by reference end to end, so a handler that assigns to them
         /// writes those values back to the control.
         /// </summary>
-        public void LastError(ref short a, ref string b, ref short c)
+        public void LastError(ref short ErrorCode, ref string ErrorString, ref short Response)
         {
             if (this.m_LastErrorDelegate != null)
             {
-                this.m_LastErrorDelegate(ref a, ref b, ref c);
+                this.m_LastErrorDelegate(ref ErrorCode, ref ErrorString, ref Response);
             }
         }
 
-        public void Progress(ref int a, ref int b, ref short c)
+        public void Progress(ref int BytesCopied, ref int MessageSize, ref short Percent)
         {
             if (this.m_ProgressDelegate != null)
             {
-                this.m_ProgressDelegate(ref a, ref b, ref c);
+                this.m_ProgressDelegate(ref BytesCopied, ref MessageSize, ref Percent);
             }
         }
     }
