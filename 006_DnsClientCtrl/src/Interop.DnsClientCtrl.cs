@@ -18,7 +18,7 @@ namespace DnsClientCtrl
         /// </summary>
         public int m_dwCookie;
 
-        public void LastError(ref short a, ref string b, ref short c)
+        public void LastError(ref short ErrorCode, ref string ErrorString, ref short Response)
         {
             // With no handler attached, the call still returns normally and the control receives
             // its own values back unchanged.
@@ -26,7 +26,7 @@ namespace DnsClientCtrl
             {
                 // The arguments are passed by ref, so any change a handler makes to the error
                 // code, text or Response is returned to the control when this call ends.
-                this.m_LastErrorDelegate(ref a, ref b, ref c);
+                this.m_LastErrorDelegate(ref ErrorCode, ref ErrorString, ref Response);
             }
         }
 
