@@ -95,7 +95,8 @@ namespace DnsClientCtrl
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime), DispId(0x16)]
         void Reset();
         [DispId(0x1f), MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall, MethodCodeType=MethodCodeType.Runtime)]
-        short Query([In, MarshalAs(UnmanagedType.BStr)] string RecordName, [In] short RecordType, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string RecordData);        [DispId(1)]
+        short Query([In, MarshalAs(UnmanagedType.BStr)] string RecordName, [In] short RecordType, [In, Out, MarshalAs(UnmanagedType.BStr)] ref string RecordData);
+        [DispId(1)]
         string HostName { [return: MarshalAs(UnmanagedType.BStr)] get; [param: In, MarshalAs(UnmanagedType.BStr)] set; }
         /// <summary>
         /// The preferred mail exchanger of HostName's domain (the MX record with the lowest
