@@ -20,8 +20,8 @@ Partial Public Class Main
     ''' its path twice.
     ''' </summary>
     Private Function getattachmentpaths(ByVal dr As DataRow) As Stack
-        Dim stack0 As New Stack
-        Dim stack1 As New Stack
+        Dim paths As New Stack
+        Dim addresses As New Stack
         Dim domain As String
         Dim drx() As DataRow
         Dim dr1 As DataRow
@@ -52,18 +52,18 @@ Partial Public Class Main
             For Each domain In aTo
                 ' Split of an empty list gives one empty element; blank entries are skipped here.
                 If Trim(domain).Length > 0 Then
-                    stack1.Push(stripemail(Trim(domain)))
+                    addresses.Push(stripemail(Trim(domain)))
                 End If
             Next
             For Each domain In aCc
                 If Trim(domain).Length > 0 Then
-                    stack1.Push(stripemail(Trim(domain)))
+                    addresses.Push(stripemail(Trim(domain)))
                 End If
             Next
 
 
-            Do While stack1.Count > 0
-                domain = CStr(stack1.Pop)
+            Do While addresses.Count > 0
+                domain = CStr(addresses.Pop)
                 ' Quotes are doubled so a value containing an apostrophe cannot break the Select
                 ' filter expression.
                 drx = Ds_Process1.LocalDomains.Select("LocalDomains = '" & domain.Replace("'", "''") & "'", "", DataViewRowState.CurrentRows)
@@ -73,16 +73,16 @@ Partial Public Class Main
                         dr1("attachmentpath") = ""
                     End If
                     If dr1("saveattachment") = True Then
-                        stack0.Push(dr1("attachmentpath"))
+                        paths.Push(dr1("attachmentpath"))
                     End If
                 Next
             Loop
-            Return stack0
+            Return paths
 
         Catch ex As Exception
             updatestatus3(ex.Message.ToString, "Save Attachment Path Lookup")
-            stack0.Clear()
-            Return stack0
+            paths.Clear()
+            Return paths
         End Try
     End Function
 

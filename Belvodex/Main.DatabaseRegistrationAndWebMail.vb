@@ -19,7 +19,6 @@ Partial Public Class Main
         Dim Myds As New DataSet()
         Dim myoleDbconnection As New System.Data.OleDb.OleDbConnection
         Dim myOleDbCommand As New System.Data.OleDb.OleDbCommand
-        Dim myCmd As New OleDbCommand
         Dim myadapter As New OleDbDataAdapter
         Dim dbversion As Long
         ' This runs on every start. Once the Version column exists, the ALTER fails and sqlexecute

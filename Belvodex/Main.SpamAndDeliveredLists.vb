@@ -16,7 +16,6 @@ Partial Public Class Main
     Private Sub senddeliveryreceipt(ByVal server As DataRow, ByVal dr As DataRow)
         Dim wl As DataRow
         Dim i As Long
-        Dim itm As New ListViewItem
         Dim MailExchanger As String
         Dim hostname As String
 

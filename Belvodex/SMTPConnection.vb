@@ -32,7 +32,6 @@ Public Class smtpConnection
             Dim recipientList As String
             Dim mailMessage As String = ""
             Dim MailIsSender As String
-            Dim StrConcatCase As Boolean = False
             While m_Tcp.Connected = True
                 command = m_Tcp.Stream.Read(vbCrLf, 255, IsLine)
 
